@@ -1,0 +1,249 @@
+''' <summary>
+''' Reads the model file named by basemodel_xmlfile and writes its results into the shared lists and
+''' fields of common_parameter.
+''' </summary>
+Public Class modeldata
+    ''' <summary>
+    ''' Fills arrayList_outdoor with every OutDoorName in file order, trimmed, with duplicates kept.
+    ''' Returns 0 when at least one name is found and 1 when none is. An empty path, or a file that
+    ''' cannot be opened, also ends with 0, the Integer default, and leaves the list unchanged.
+    ''' </summary>
+    Public Function outmodellistserach() As Integer
+        Dim xmlfile As String = basemodel_xmlfile
+        Dim reader As Xml.XmlReader = Nothing
+        Dim strmodel As String
+
+        strmodel = ""
+        ' Like with a Nothing pattern matches only an empty or Nothing string, so this tests for a
+        ' non-empty path.
+        If Not (xmlfile Like Nothing) Then
+
+            Try
+                reader = Xml.XmlReader.Create(xmlfile)
+
+            Catch ex As Exception
+                MsgBox("Xml File Read Error!")
+                GoTo Ending
+
+            End Try
+            ' Cleared only after the file opens, so a failed open keeps the previous list.
+            arrayList_outdoor.Clear()
+            While reader.Read
+
+                If reader.NodeType = Xml.XmlNodeType.Element AndAlso reader.LocalName = "Model" Then
+
+                    ' A missing attribute gives Nothing and an empty one gives "", and both skip
+                    ' the element along with its children.
+                    If Not (reader.GetAttribute("OutDoorName") Like Nothing) Then
+
+                        strmodel = reader.GetAttribute("OutDoorName")
+                        arrayList_outdoor.Add(strmodel.Trim)
+
+                    Else : reader.Skip()
+                    End If
+
+
+                End If
+
+            End While
+
+            reader.Close()
+
+            If arrayList_outdoor.Count = 0 Then
+                Return 1
+            Else
+                Return 0
+            End If
+
+        Else : GoTo Ending
+
+
+        End If
+Ending:
+    End Function
+    ''' <summary>
+    ''' Fills arrayList_indoor with the InDoorName of every Model whose trimmed OutDoorName equals
+    ''' the trimmed argument. Same return rules as outmodellistserach.
+    ''' </summary>
+    Public Function inmodellistserach(ByVal outdoormodel As String) As Integer   '-20110303
+        Dim xmlfile As String = basemodel_xmlfile
+        Dim reader As Xml.XmlReader = Nothing
+        Dim strmodel As String
+
+        strmodel = ""
+        If Not (xmlfile Like Nothing) Then
+
+            Try
+                reader = Xml.XmlReader.Create(xmlfile)
+
+            Catch ex As Exception
+                MsgBox("Xml File Read Error!")
+                GoTo Ending
+
+            End Try
+            arrayList_indoor.Clear()
+            While reader.Read
+
+                If reader.NodeType = Xml.XmlNodeType.Element AndAlso reader.LocalName = "Model" AndAlso reader.GetAttribute("OutDoorName").Trim = outdoormodel.Trim Then
+
+                    If Not (reader.GetAttribute("InDoorName") Like Nothing) Then
+
+                        arrayList_indoor.Add(reader.GetAttribute("InDoorName").Trim)
+
+                    Else : reader.Skip()
+                    End If
+
+
+                End If
+
+            End While
+
+            reader.Close()
+
+            If arrayList_indoor.Count = 0 Then
+                Return 1 ' 1 沒有所使用的外機的內機資料 
+            Else
+                Return 0
+            End If
+
+        Else : GoTo Ending
+
+
+        End If
+Ending:
+    End Function
+    ''' <summary>
+    ''' Loads the ratings of the first Model matching both names into the shared fields. Returns 0
+    ''' only when all ten figures are nonzero, comptype is nonzero and multi is non-empty; otherwise
+    ''' it returns 1, including when no Model matches.
+    ''' </summary>
+    Public Function basemodelparameter(ByVal outdoormodel As String, ByVal indoormodel As String) As Integer
+        ' Reset first so that a missing attribute, or no match at all, leaves zero and fails the
+        ' completeness check below.
+        coolratedability = 0.0
+        coolratedpower = 0.0
+        coolhalfability = 0.0
+        coolhalfpower = 0.0
+        heatratedability = 0.0
+        heatratedpower = 0.0
+        heathalfability = 0.0
+        heathalfpower = 0.0
+        heatlowratedability = 0.0
+        heatlowratedpower = 0.0
+        comptype = 0
+        multi = ""
+
+        Dim xmlfile As String = basemodel_xmlfile
+        Dim R0 As Xml.XmlReader = Nothing
+
+        
+        If Not (xmlfile Like Nothing) Then
+
+            Try
+                R0 = Xml.XmlReader.Create(xmlfile)
+
+            Catch ex As Exception
+                MsgBox("Xml File Read Error!")
+                GoTo Ending
+
+            End Try
+            
+            While R0.Read
+
+                If R0.NodeType = Xml.XmlNodeType.Element AndAlso R0.LocalName = "Model" Then
+                    If (R0.GetAttribute("OutDoorName").Trim = outdoormodel.Trim) AndAlso (R0.GetAttribute("InDoorName").Trim = indoormodel.Trim) Then
+
+
+                        ' Reads the children of the matched Model, and the next Model start
+                        ' element ends it. When the match is the last Model, this runs to end of
+                        ' file and the check after the outer loop decides the result.
+                        While R0.Read
+                            If R0.NodeType = Xml.XmlNodeType.Element Then
+                                Select Case R0.LocalName
+                                    Case "Type"
+
+                                        If Not (R0.GetAttribute("Comp") Like Nothing) Then
+                                            ' CInt and CSng parse with the current culture; a
+                                            ' non-numeric value throws and nothing here catches
+                                            ' it.
+                                            comptype = CInt(R0.GetAttribute("Comp"))
+                                        End If
+                                        If Not (R0.GetAttribute("Multi") Like Nothing) Then
+                                            multi = R0.GetAttribute("Multi").Trim
+                                        End If
+                                        
+                                    Case "Cool"
+                                        If Not (R0.GetAttribute("NormalCapacity") Like Nothing) Then
+                                            coolratedability = CSng(R0.GetAttribute("NormalCapacity"))
+                                        End If
+                                        If Not (R0.GetAttribute("NormalConsumption") Like Nothing) Then
+                                            coolratedpower = CSng(R0.GetAttribute("NormalConsumption"))
+
+                                        End If
+                                        If Not (R0.GetAttribute("InterlevelCapacity") Like Nothing) Then
+                                            coolhalfability = CSng(R0.GetAttribute("InterlevelCapacity"))
+                                        End If
+                                        If Not (R0.GetAttribute("InterlevelConsumption") Like Nothing) Then
+                                            coolhalfpower = CSng(R0.GetAttribute("InterlevelConsumption"))
+                                        End If
+                                    Case "Heat"
+                                        If Not (R0.GetAttribute("NormalCapacity") Like Nothing) Then
+                                            heatratedability = CSng(R0.GetAttribute("NormalCapacity"))
+                                        End If
+                                        If Not (R0.GetAttribute("NormalConsumption") Like Nothing) Then
+                                            heatratedpower = CSng(R0.GetAttribute("NormalConsumption"))
+                                        End If
+                                        If Not (R0.GetAttribute("InterlevelCapacity") Like Nothing) Then
+                                            heathalfability = CSng(R0.GetAttribute("InterlevelCapacity"))
+                                        End If
+                                        If Not (R0.GetAttribute("InterlevelConsumption") Like Nothing) Then
+                                            heathalfpower = CSng(R0.GetAttribute("InterlevelConsumption"))
+                                        End If
+                                        If Not (R0.GetAttribute("LowerCapacity") Like Nothing) Then '-20110614 for hHX/HX before comment
+                                            heatlowratedability = CSng(R0.GetAttribute("LowerCapacity"))
+                                        End If
+                                        If Not (R0.GetAttribute("LowerConsumption") Like Nothing) Then
+                                            heatlowratedpower = CSng(R0.GetAttribute("LowerConsumption"))
+                                        End If
+
+
+                                    ' Reaching another Model means every Type, Cool and Heat child
+                                    ' of the match has been read.
+                                    Case "Model"
+                                        R0.Close()
+
+                                        If coolratedability = 0.0 Or coolratedpower = 0.0 Or coolhalfability = 0.0 Or coolhalfpower = 0.0 Or (heatratedability = 0.0 Or heatratedpower = 0.0 Or heathalfability = 0.0 Or heathalfpower = 0.0 Or heatlowratedability = 0.0 Or heatlowratedpower = 0.0) Or comptype = 0 Or multi = "" Then
+                                            Return 1
+                                        Else
+                                            Return 0
+                                        End If
+
+                                End Select
+
+
+                            End If
+                        End While
+
+                    Else : R0.Skip()
+                    End If
+
+
+                End If
+
+            End While
+
+
+            R0.Close()
+            If coolratedability = 0.0 Or coolratedpower = 0.0 Or coolhalfability = 0.0 Or coolhalfpower = 0.0 Or heatratedability = 0.0 Or heatratedpower = 0.0 Or heathalfability = 0.0 Or heathalfpower = 0.0 Or heatlowratedability = 0.0 Or heatlowratedpower = 0.0 Or comptype = 0 Or multi = "" Then
+                Return 1
+            Else
+                Return 0
+            End If
+
+
+        Else : GoTo Ending
+        End If
+Ending:
+    End Function
+
+End Class
