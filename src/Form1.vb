@@ -15,8 +15,8 @@ Public Class Form1
         tempunitceliusflag = True
         editpjflag = False
 
-        ' The widths stay zero until ColumnWidthChanged fires. Applying saved widths further down
-        ' fires it, so the exit button saves whatever these hold then.
+        ' The widths are copied from the grid once its columns exist, and again whenever
+        ' ColumnWidthChanged fires, so the exit button saves the widths shown.
         w0 = 0
         w1 = 0
         w2 = 0
@@ -179,6 +179,8 @@ Public Class Form1
         For i = 0 To 10
             DataGridView1.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
+
+        dataGridView1_ColumnWidthChanged(DataGridView1, Nothing)
 
         DataGridView1.ReadOnly = True
 

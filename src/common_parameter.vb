@@ -318,19 +318,4 @@ Public Module common_parameter
 
     End Function
 
-    ''' <summary>
-    ''' ANSI variant. A ByVal String in a Declare is copied back after the call, which is how the
-    ''' buffer receives the text. cchData is the buffer size in characters, and the return value
-    ''' counts the terminator.
-    ''' </summary>
-    Public Declare Function GetLocaleInfo Lib "kernel32.dll" Alias "GetLocaleInfoA" _
-     (ByVal Locale As Integer, _
-      ByVal LCType As Integer, _
-      ByVal lpLCData As String, _
-      ByVal cchData As Integer) As Integer
-
-    ''' <summary>
-    ''' Reads the user's locale setting, not the thread culture.
-    ''' </summary>
-    Public Declare Function GetUserDefaultLCID Lib "kernel32.dll" () As Integer
 End Module

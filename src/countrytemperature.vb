@@ -514,7 +514,7 @@ Public Class countrytemperature
                 ' gives December 31. The current year decides February, so the total is 8760 rows,
                 ' or 8784 in a leap year.
                 For xw = 2 To 13
-                    xdaycount(xw - 2) = Day(DateSerial(Year(Now), xw, 0))
+                    xdaycount(xw - 2) = DateAndTime.Day(DateSerial(Year(Now), xw, 0))
                     xtotalrowquantity = xtotalrowquantity + xdaycount(xw - 2) * 24
                 Next
 
