@@ -1,20 +1,13 @@
 ''' <summary>The start: Form1_Load reads the history and its settings row; the agreement's marker file.</summary>
 Public Class StartTests
 
-    Private Shared Function Start(ByVal robot As Robot) As Form1
-        Dim f As New Form1
-        f.Show()
-        Return f
-    End Function
-
     <Fact>
     Public Sub Start_ShowsTheHistoryWithTheSavedLayoutAndSettings()
         Dim folder As String = Workspace.Open()
-        File.WriteAllText(agreementFile, "")
         File.WriteAllText(projecthistoryfile, "<ArrayOfProject><Project Setting=""table""><SettingDescription w0=""60"" w1=""170"" w2="""" w3="""" w4="""" w5="""" w6="""" w7="""" w8="""" w9="""" w10="""" form2xsize=""900"" form2ysize=""700"" electricuniprice=""0.45"" co2kgfactor=""0.5"" currency=""JPY"" tempunit=""false"" /></Project>" &
             "<Project Name=""P1""><ProjectDescription Calctype=""model base"" Remarks=""desc""><Date create=""c"" edit=""e"" install=""i"" commission=""m"" /><Person Customer=""cu"" Incharge=""pe"" /><Note>note</Note></ProjectDescription></Project></ArrayOfProject>")
         Using robot As New Robot
-            Dim f As Form1 = Start(robot)
+            Dim f As Form1 = StartForm1()
             Assert.Equal(1, f.DataGridView1.RowCount)
             Assert.Equal(New Object() {1, "P1", "c", "e", "cu", "i", "m", "model base", "desc", "pe", "note"},
                          Enumerable.Range(0, 11).Select(Function(i) f.DataGridView1.Item(i, 0).Value).ToArray())
@@ -36,7 +29,8 @@ Public Class StartTests
                                      d.CheckBox1.Checked = True
                                      d.OK_Button.PerformClick()
                                  End Sub)
-            Dim f As Form1 = Start(robot)
+            Dim f As New Form1
+            f.Show()
             Assert.True(File.Exists(agreementFile))
             Assert.True(f.Visible)
             f.Hide()

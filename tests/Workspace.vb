@@ -29,6 +29,14 @@ Public Module Workspace
         Return folder
     End Function
 
+    ''' <summary>Form1 started as the program starts it, the agreement accepted earlier.</summary>
+    Public Function StartForm1() As Form1
+        File.WriteAllText(agreementFile, "")
+        Dim f As New Form1
+        f.Show()
+        Return f
+    End Function
+
 End Module
 
 ''' <summary>
@@ -41,11 +49,14 @@ Public Class Robot
 
     Private ReadOnly steps As New List(Of Func(Of Form, Boolean))
     Private WithEvents clock As New Timer With {.Interval = 50}
+    ' A second timer, as a step's own message box opens inside the first one's tick.
+    Private WithEvents boxes As New Timer With {.Interval = 50}
     Public ReadOnly Messages As New List(Of String)
     Public Answer As DialogResult = DialogResult.Yes
 
     Public Sub New()
         clock.Start()
+        boxes.Start()
     End Sub
 
     ''' <summary>Runs action on the first open form of type T, once.</summary>
@@ -59,14 +70,18 @@ Public Class Robot
                   End Function)
     End Sub
 
+    Private Sub boxes_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles boxes.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
+                Dim text As String = CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
+                Messages.Add(text)
+                f.DialogResult = If(text.Contains("?"), Answer, DialogResult.OK)
+            End If
+        Next
+    End Sub
+
     Private Sub clock_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles clock.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If f.GetType().Name = "MessageBoxForm" Then
-                Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                Messages.Add(CStr(text.GetValue(f)))
-                f.DialogResult = If(Answer = DialogResult.Yes AndAlso Not CStr(text.GetValue(f)).Contains("?"), DialogResult.OK, Answer)
-                Return
-            End If
             For Each s As Func(Of Form, Boolean) In steps.ToList()
                 If s(f) Then
                     steps.Remove(s)
@@ -76,8 +91,18 @@ Public Class Robot
         Next
     End Sub
 
+    ''' <summary>Lets the program run until done is true, at most ten seconds.</summary>
+    Public Sub WaitUntil(ByVal done As Func(Of Boolean))
+        Dim limit As Date = Now.AddSeconds(10)
+        While Not done() AndAlso Now < limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        Assert.True(done(), "The program did not get there in time.")
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
-        clock.Stop()
         clock.Dispose()
+        boxes.Dispose()
     End Sub
 End Class
