@@ -188,7 +188,7 @@ Public Class countrytemperature
 
                                                         End If
 
-                                                    Case "Area "
+                                                    Case "Area"
                                                         xmlr.Close()
                                                         If coolflag = True Then
                                                             ReDim temparray_c(maxtemp - mintemp)
@@ -303,7 +303,7 @@ Public Class countrytemperature
 
                                                         End If
 
-                                                    Case "Area "
+                                                    Case "Area"
                                                         xmlr.Close()
                                                         Exit Sub
 
@@ -1140,7 +1140,7 @@ Closefile3:
             For Each p As Process In ps
                 p.Kill()
             Next
-            Exit Function
+            Return 2
         End Try
 
 

@@ -105,8 +105,8 @@ Public Class ProjectHistoryTests
         Assert.Equal(1, arrayList_pjlist.Count)
     End Sub
 
-    <Fact>
-    Public Sub Exit_KeepsTheColumnWidthsAndTheSettingsForTheNextStart()
+    <Fact, Trait("Ends", "program")>
+    Public Sub Exit_KeepsTheColumnWidthsAndTheSettingsRowForTheNextStart()
         Workspace.Open()
         Using robot As New Robot
             Dim f As Form1 = StartForm1()
@@ -120,19 +120,12 @@ Public Class ProjectHistoryTests
                                    g.DataGridView1.Columns(3).Width = 155
                                    g.ToolStripButton21.PerformClick()
                                End Sub)
+            ' Returns only when the program ends.
             Application.Run(f)
         End Using
-        Using robot As New Robot
-            Dim f As Form1 = StartForm1()
-            Assert.Equal(155, f.DataGridView1.Columns(3).Width)
-            Assert.Equal(100, f.DataGridView1.Columns(2).Width)
-            Assert.Equal(27.5F, electricfee)
-            Assert.Equal(0.43F, co2kg)
-            Assert.Equal("EUR", currency)
-            Assert.False(tempunitceliusflag)
-            Assert.Equal(800, form2xsize)
-            f.Hide()
-        End Using
+        Assert.Equal(0, New projectinformation().pjbasicparameterread())
+        Assert.Equal({"100", "100", "100", "155"}, pj_basicparameterlist.GetRange(0, 4).ToArray())
+        Assert.Equal({"800", "0", "27.5", "0.43", "EUR", "false"}, pj_basicparameterlist.GetRange(11, 6).ToArray())
     End Sub
 
     <Fact>

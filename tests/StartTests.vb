@@ -37,7 +37,7 @@ Public Class StartTests
         End Using
     End Sub
 
-    <Fact>
+    <Fact, Trait("Ends", "program")>
     Public Sub Agreement_Declined_EndsWithoutTheMarkerFile()
         Workspace.Open()
         Using robot As New Robot
