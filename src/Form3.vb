@@ -432,13 +432,13 @@ Public Class Form3
             Chart2.Series.Add(data3)
         End If
 
-        ' 12 values per project, read from value(2) to value(13) of the same pj_yearcost rows, one
-        ' per label Jan to Dec.
+        ' 12 values per project, the monthly electricity costs in value(2) to value(13) of the
+        ' pj_monthlycost rows, one per label Jan to Dec.
         Dim z(2, 11) As Single
         Dim value() As String
 
         'データセット呼出し
-        For Each value In pj_yearcost
+        For Each value In pj_monthlycost
             If pj1 = value(0) AndAlso nu1 = value(1) Then
                 For i = 2 To 13
                     z(0, i - 2) = value(i)

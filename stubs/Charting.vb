@@ -1,10 +1,6 @@
 ' Stand-in for System.Windows.Forms.DataVisualization.Charting, whose Mono build throws
 ' NotImplementedException. A plain renderer: each series' points as a line or as columns, scaled
 ' to the chart, with the titles and the series names.
-Imports System.ComponentModel
-Imports System.Drawing.Imaging
-Imports System.IO
-Imports System.Windows.Forms
 
 Namespace System.Windows.Forms.DataVisualization.Charting
 
@@ -282,7 +278,10 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             Next
             Dim slot As Single = CSng(plot.Width / count)
             Dim labels As Series = allSeries.Find(Function(s) s.Points.Count = count)
-            For i As Integer = 0 To count - 1
+            ' Every step-th label, so that they do not overlap.
+            Dim widest As Single = labels.Points.Max(Function(p) g.MeasureString(p.AxisLabel, Font).Width)
+            Dim [step] As Integer = Math.Max(1, CInt(Math.Ceiling((widest + 4) / slot)))
+            For i As Integer = 0 To count - 1 Step [step]
                 g.DrawString(labels.Points(i).AxisLabel, Font, Brushes.Black, plot.Left + slot * i + 2, plot.Bottom + 3)
             Next
 

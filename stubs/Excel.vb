@@ -1,9 +1,5 @@
 ' Stand-in for Excel's automation objects (CreateObject("Excel.Application")) that
 ' countrytemperature and exceltable drive. It reads and writes real .xls workbooks through NPOI.
-Imports System.IO
-Imports System.Runtime.InteropServices
-Imports NPOI.HSSF.UserModel
-Imports NPOI.SS.UserModel
 
 Namespace Excel
 

@@ -1,6 +1,5 @@
 ' Stand-in for the MSXML2 DOM (COM) that projectinformation and countrytemperature.xmlimport use,
 ' written over System.Xml. Like MSXML by default, load drops whitespace-only text.
-Imports System.Xml
 
 Namespace MSXML2
 

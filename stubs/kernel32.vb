@@ -1,6 +1,5 @@
 ' Stand-in for the two kernel32.dll locale functions that common_parameter declared
 ' (GetUserDefaultLCID, GetLocaleInfoA); Mono cannot load kernel32. Answers from CultureInfo.
-Imports System.Globalization
 
 Public Module kernel32
 

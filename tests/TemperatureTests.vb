@@ -1,4 +1,3 @@
-Imports NPOI.HSSF.UserModel
 
 ''' <summary>Jobs 8 and 9: temperature data exported to Excel, imported from Excel, removed.</summary>
 Public Class TemperatureTests

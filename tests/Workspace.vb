@@ -1,4 +1,3 @@
-Imports System.Reflection
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -67,6 +66,17 @@ Public Class Robot
                           Return True
                       End If
                       Return False
+                  End Function)
+    End Sub
+
+    ''' <summary>Answers Mono's file dialog as a user does: types the file name, clicks Save or Open.</summary>
+    Public Sub ChooseFile(ByVal dialog As FileDialog, ByVal file As String)
+        steps.Add(Function(f As Form)
+                      If f.GetType().Name <> "DialogForm" OrElse Not f.Visible Then Return False
+                      Dim field = Function(name As String) GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
+                      CType(field("fileNameComboBox"), ComboBox).Text = file
+                      CType(field("openSaveButton"), Button).PerformClick()
+                      Return True
                   End Function)
     End Sub
 

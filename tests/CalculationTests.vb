@@ -1,0 +1,288 @@
+''' <summary>Jobs 10 to 15: the calculation page opened from Form1, calculated, saved and reported.</summary>
+Public Class CalculationTests
+
+    ''' <summary>A year of hourly temperatures for Osaka and Sapporo in Japan, in the layout that
+    ''' xmlimport writes, and Japan in the country list.</summary>
+    Public Shared Sub WriteClimate()
+        Using w As Xml.XmlWriter = Xml.XmlWriter.Create(capitalofcountrytemp_xmlfile & "J.xml")
+            w.WriteStartElement("ArrayOfCountry")
+            w.WriteStartElement("Country")
+            w.WriteAttributeString("Name", "Japan")
+            For Each area As KeyValuePair(Of String, Double) In {New KeyValuePair(Of String, Double)("Osaka", 17), New KeyValuePair(Of String, Double)("Sapporo", 9)}
+                w.WriteStartElement("Area")
+                w.WriteStartElement("Area")
+                w.WriteAttributeString("Name", area.Key)
+                w.WriteStartElement("Record")
+                For d As Integer = 0 To 364
+                    Dim day As Date = New Date(2026, 1, 1).AddDays(d)
+                    For h As Integer = 1 To 24
+                        w.WriteStartElement("Record")
+                        w.WriteAttributeString("Month", day.Month.ToString)
+                        w.WriteAttributeString("Day", day.Day.ToString)
+                        w.WriteAttributeString("Hour", h.ToString)
+                        w.WriteAttributeString("DBT", Math.Round(area.Value - 11 * Math.Cos(2 * Math.PI * (d - 19) / 365) + 4 * Math.Sin(2 * Math.PI * (h - 9) / 24), 1).ToString(Globalization.CultureInfo.InvariantCulture))
+                        w.WriteEndElement()
+                    Next
+                Next
+                w.WriteEndElement()
+                w.WriteEndElement()
+                w.WriteEndElement()
+            Next
+            w.WriteEndElement()
+            w.WriteEndElement()
+        End Using
+        File.WriteAllText(nameofcountry_xmlfile, "<ArrayOfCountry><Country Name=""Japan"" /></ArrayOfCountry>")
+    End Sub
+
+    ''' <summary>Form1 started on the climate data, with an electricity price and a CO2 factor.</summary>
+    Private Shared Function Start() As Form1
+        Workspace.Open()
+        WriteClimate()
+        Dim f As Form1 = StartForm1()
+        electricfee = 30
+        co2kg = 0.5
+        currency = "JPY"
+        Return f
+    End Function
+
+    Private Shared Function Page() As Form2
+        Return Application.OpenForms.OfType(Of Form2).Last()
+    End Function
+
+    Private Shared Sub AddModelCase(ByVal p As Form2, ByVal indoor As String)
+        p.TabControl1.SelectedTab = p.TabPage2
+        p.ComboBox5.SelectedItem = "OD-50M"
+        p.ComboBox6.SelectedItem = indoor
+        p.Button5.PerformClick()
+    End Sub
+
+    Private Shared Sub AddParameterCase(ByVal p As Form2, ByVal comp As String, ByVal multi As String, ByVal ratings() As Integer)
+        p.TabControl1.SelectedTab = p.TabPage2
+        p.Button5.PerformClick()
+        Dim r As Integer = p.DataGridView3.RowCount - 1
+        p.DataGridView3(1, r).Value = comp
+        p.DataGridView3(2, r).Value = multi
+        For k As Integer = 0 To 9
+            p.DataGridView3(14 + k, r).Value = ratings(k).ToString
+        Next
+    End Sub
+
+    Private Shared Function Apf(ByVal p As Form2, ByVal r As Integer) As Double
+        Return Val(p.DataGridView3(10, r).Value)
+    End Function
+
+    <Fact>
+    Public Sub ModelBase_TwoCases_CalculateResultsTablesChartsAndCosts()
+        Dim f As Form1 = Start()
+        Using robot As New Robot
+            f.ToolStripButton25.PerformClick()
+            Dim p As Form2 = Page()
+            Assert.Equal({"Japan"}, p.ComboBox1.Items.Cast(Of String).ToArray())
+            Assert.Equal({"Osaka", "Sapporo"}, p.ComboBox2.Items.Cast(Of String).ToArray())
+            Assert.Equal({"OD-50M", "OD-28S"}, p.ComboBox5.Items.Cast(Of String).ToArray())
+            AddModelCase(p, "ID-25W")
+            AddModelCase(p, "ID-50C")
+            p.Button1.PerformClick()
+            Assert.Empty(robot.Messages)
+
+            Assert.InRange(Apf(p, 0), 2, 8)
+            Assert.InRange(Apf(p, 1), 2, 8)
+            Assert.NotEqual(Apf(p, 0), Apf(p, 1))
+            Dim kwh As Double = Val(p.DataGridView3(4, 0).Value) + Val(p.DataGridView3(7, 0).Value)
+            Assert.InRange(Val(p.DataGridView3(11, 0).Value), kwh * 30 - 2, kwh * 30 + 2)
+            Assert.InRange(Val(p.DataGridView3(12, 0).Value), kwh * 0.5 - 0.1, kwh * 0.5 + 0.1)
+            Assert.Equal(14, p.DataGridView4.RowCount)
+            Assert.Equal("Heating Energy", p.DataGridView4(0, 11).Value)
+            Assert.Equal(totalHSTE, CSng(Enumerable.Range(0, 12).Sum(Function(m) monthtotal(m, 4, 1))), 0)
+            For Each s As MemoryStream In {stream1, stream2, stream3, stream4, stream5}
+                Assert.True(s.Length > 0)
+            Next
+
+            Dim years() As String = pj_yearcost.Cast(Of String()).Last()
+            Dim months() As String = pj_monthlycost.Cast(Of String()).Last()
+            Assert.Equal({"", "2"}, years.Take(2).ToArray())
+            Dim cost As Double = Val(p.DataGridView3(11, 1).Value)
+            Assert.InRange(Val(years(14)), cost * 12 - 1, cost * 12 + 1)
+            Assert.InRange(months.Skip(2).Sum(Function(v) Val(v)), cost - 0.1, cost + 0.1)
+
+            ' Calculating again replaces the page's rows, so its list numbers stay 1 to n.
+            p.Button1.PerformClick()
+            Assert.Equal({"1", "2"}, pj_yearcost.Cast(Of String()).Where(Function(v) v(0) = "").Select(Function(v) v(1)).ToArray())
+            Assert.Equal(2, pj_monthlycost.Cast(Of String()).Count(Function(v) v(0) = ""))
+            p.Close()
+        End Using
+        f.Hide()
+    End Sub
+
+    <Fact>
+    Public Sub ParameterBase_OneCase_CalculatesFromTheTypedRatings()
+        Dim f As Form1 = Start()
+        Using robot As New Robot
+            f.ToolStripButton24.PerformClick()
+            Dim p As Form2 = Page()
+            Assert.False(p.ComboBox5.Visible)
+            AddParameterCase(p, "2", "A", {5000, 1450, 2500, 520, 6000, 1550, 3000, 580, 4700, 1650})
+            p.Button1.PerformClick()
+            Assert.Empty(robot.Messages)
+            Assert.Equal(2, comptype)
+            Assert.True(multitype)
+            Dim modelbase As Double = Apf(p, 0)
+            Assert.InRange(modelbase, 2, 8)
+            Assert.Equal(0, stream4.Length)
+
+            ' The model OD-50M / ID-50C carries the same ratings.
+            f.ToolStripButton25.PerformClick()
+            Dim q As Form2 = Page()
+            AddModelCase(q, "ID-50C")
+            q.Button1.PerformClick()
+            Assert.Equal(modelbase, Apf(q, 0))
+
+            p.DataGridView3(1, 0).Value = "7"
+            p.Button1.PerformClick()
+            Assert.Equal("Case 1: The Compressor Type 7 Is Unknown!!", robot.Messages.Single())
+            p.Close()
+            q.Close()
+        End Using
+        f.Hide()
+    End Sub
+
+    <Fact>
+    Public Sub Save_ThenOpenFromTheList_ShowsEveryInputAsItWas()
+        Dim f As Form1 = Start()
+        Using robot As New Robot
+            calculationmode = "parameter base"
+            Assert.Equal(1, New projectinformation().pjxmlfileedit("Alpha", 1))
+            Call New projectinformation().pjxmlfileread()
+            f.DataGridView1.Rows.Add(1, "Alpha", "", "", "", "", "", "parameter base", "", "", "")
+            selectedrow = 0
+            f.ToolStripButton19.PerformClick()
+            Dim p As Form2 = Page()
+            Assert.Equal("Calculation Page: Alpha [parameter base]", p.Text)
+            p.ComboBox2.SelectedItem = "Sapporo"
+            p.ComboBox3.SelectedItem = "EvercoolRoom"
+            p.TextBox3.Text = "18"
+            p.TextBox4.Text = "22"
+            p.TextBox5.Text = "35"
+            p.ComboBox4.Text = "4200"
+            p.TextBox1.Text = "25"
+            p.TextBox9.Text = "10/15"
+            p.TextBox8.Text = "10/1"
+            p.DataGridView1(3, 6).Value = True
+            p.DataGridView2(9, 0).Value = False
+            p.TextBox15.Text = "1200"
+            AddParameterCase(p, "3", "B", {2800, 780, 1400, 280, 3600, 900, 1800, 330, 2900, 980})
+            p.Button2.PerformClick()
+            Assert.Equal({"Pj Data Has Been Saved!!"}, robot.Messages)
+            p.Button2.PerformClick()
+            Assert.Equal("Pj Data Has Been Saved!!", robot.Messages.Last())
+            Dim texts = Function(x As Form2) New Control() {x.ComboBox1, x.ComboBox2, x.ComboBox3, x.ComboBox4, x.TextBox1, x.TextBox2, x.TextBox3, x.TextBox4, x.TextBox5, x.TextBox6, x.TextBox7,
+                                                             x.TextBox8, x.TextBox9, x.TextBox10, x.TextBox11, x.TextBox12, x.TextBox13, x.TextBox14, x.TextBox15, x.TextBox16}.Select(Function(c) c.Text).ToArray()
+            Dim saved() As String = texts(p)
+            Dim cooling() As Boolean = Enumerable.Range(0, 168).Select(Function(i) CBool(If(p.DataGridView1(i Mod 24, i \ 24).Value, False))).ToArray()
+            Dim heating() As Boolean = Enumerable.Range(0, 168).Select(Function(i) CBool(If(p.DataGridView2(i Mod 24, i \ 24).Value, False))).ToArray()
+            Dim row() As String = Enumerable.Range(0, 24).Select(Function(k) If(p.DataGridView3(k, 0).Value, "").ToString).ToArray()
+            p.Close()
+
+            f.ToolStripButton19.PerformClick()
+            Dim q As Form2 = Page()
+            Assert.NotSame(p, q)
+            Assert.Equal(saved, texts(q))
+            Assert.Equal(cooling, Enumerable.Range(0, 168).Select(Function(i) CBool(If(q.DataGridView1(i Mod 24, i \ 24).Value, False))).ToArray())
+            Assert.Equal(heating, Enumerable.Range(0, 168).Select(Function(i) CBool(If(q.DataGridView2(i Mod 24, i \ 24).Value, False))).ToArray())
+            Assert.Equal(row, Enumerable.Range(0, 24).Select(Function(k) If(q.DataGridView3(k, 0).Value, "").ToString).ToArray())
+            Assert.Equal(1, q.DataGridView3.RowCount)
+            q.Close()
+        End Using
+        f.Hide()
+    End Sub
+
+    <Fact>
+    Public Sub EvercoolRoom_RunsThroughJra4048Cool_AndRefusesABalancePointBelowTheLoadFlatTemperature()
+        Dim f As Form1 = Start()
+        Using robot As New Robot
+            f.ToolStripButton25.PerformClick()
+            Dim p As Form2 = Page()
+            p.ComboBox3.SelectedItem = "EvercoolRoom"
+            Assert.True(p.TextBox3.Visible)
+            p.TextBox3.Text = "20"
+            p.TextBox4.Text = "22"
+            p.TextBox5.Text = "40"
+            p.TextBox6.Text = "1/1"
+            p.TextBox7.Text = "12/31"
+            AddModelCase(p, "ID-25W")
+            p.Button1.PerformClick()
+            Assert.Empty(robot.Messages)
+            Assert.Equal(-40, mintemp_c)
+            Assert.Equal({20, 22, 40}, {Tfl, Tfca, CInt(Rtio)})
+            Assert.Equal("0.0", p.DataGridView3(6, 0).Value)
+            Assert.True(Val(p.DataGridView3(3, 0).Value) > 0)
+            Assert.Equal(Val(p.DataGridView3(3, 0).Value) / Val(p.DataGridView3(4, 0).Value), Apf(p, 0), 1)
+
+            p.ComboBox4.Text = "20000"
+            p.Button1.PerformClick()
+            Assert.Equal("Case 1: The Balance Point Falls Below the Load-flat Temperature!!", robot.Messages.Single())
+            p.Close()
+        End Using
+        f.Hide()
+    End Sub
+
+    ''' <summary>Hours that tem_analysis counts in all its bands.</summary>
+    Private Shared Function Counted(ByVal windows() As Integer, ByVal days() As Integer, ByVal hours() As Integer) As Integer
+        Dim ctry As New countrytemperature
+        ReDim scheduletable_cool(23, 6)
+        For d As Integer = 0 To 6
+            For Each h As Integer In hours
+                scheduletable_cool(h, d) = True
+            Next
+        Next
+        ctry.tem_analysis("Japan", "Osaka", windows(0), windows(1), windows(2), windows(3), windows(4), windows(5), windows(6), windows(7), days(0), days(1), days(2), days(3), days(4), days(5), days(6), -40, 50, True)
+        Return temparray_c.Sum()
+    End Function
+
+    <Fact>
+    Public Sub TemAnalysis_CountsTheDateWindowsTheScheduleAndOnlyTheChosenArea()
+        Workspace.Open()
+        WriteClimate()
+        Dim everyday() As Integer = {1, 1, 1, 1, 1, 1, 1}
+        Dim allhours() As Integer = Enumerable.Range(0, 24).ToArray()
+        ' One area of two in the country: a year is 8760 hours, not those of both areas.
+        Assert.Equal(8760, Counted({1, 1, 12, 31, 0, 0, 0, 0}, everyday, allhours))
+        Assert.Equal(30 * 24, Counted({6, 1, 6, 30, 0, 0, 0, 0}, everyday, allhours))
+        Assert.Equal((30 + 31) * 24, Counted({6, 1, 6, 30, 8, 1, 8, 31}, everyday, allhours))
+        Assert.Equal(15 * 24 + 10 * 24, Counted({6, 16, 6, 30, 8, 22, 8, 31}, everyday, allhours))
+        Assert.Equal(30 * 2, Counted({6, 1, 6, 30, 0, 0, 0, 0}, everyday, {8, 17}))
+        Assert.InRange(Counted({6, 1, 6, 30, 0, 0, 0, 0}, {1, 0, 0, 0, 0, 0, 0}, allhours), 4 * 24, 5 * 24)
+    End Sub
+
+    <Fact>
+    Public Sub Report_HoldsTheProjectInputsCasesMonthlyResultsAndCharts()
+        Dim f As Form1 = Start()
+        Dim report As String = Path.Combine(currentdir, "report.xls")
+        Using robot As New Robot
+            f.ToolStripButton25.PerformClick()
+            Dim p As Form2 = Page()
+            AddModelCase(p, "ID-25W")
+            AddModelCase(p, "ID-50C")
+            p.Button1.PerformClick()
+            robot.ChooseFile(p.SaveFileDialog1, report)
+            p.Button3.PerformClick()
+            Assert.Equal("Excel Report File Has Been Completed!!", robot.Messages.Single())
+            p.Close()
+        End Using
+        f.Hide()
+        Using stream As New FileStream(report, FileMode.Open)
+            Dim book As New HSSFWorkbook(stream)
+            Dim sheet = book.GetSheet("Calculation")
+            Assert.Equal("model base", sheet.GetRow(12).GetCell(3).StringCellValue)
+            Assert.Equal("Osaka", sheet.GetRow(7).GetCell(12).StringCellValue)
+            Assert.Equal("6/1", sheet.GetRow(8).GetCell(10).StringCellValue)
+            Assert.Equal("ID-50C", sheet.GetRow(31).GetCell(3).StringCellValue)
+            Assert.Equal(CStr(extable3(1, 10)), sheet.GetRow(31).GetCell(11).StringCellValue)
+            Assert.Equal("Heating Energy", sheet.GetRow(75).GetCell(2).StringCellValue)
+            Assert.Equal(CDbl(extable5(11, 2)), sheet.GetRow(75).GetCell(5).NumericCellValue)
+            Dim pictures = CType(book.GetSheet("Graph").DrawingPatriarch, HSSFPatriarch).Children.OfType(Of HSSFPicture)()
+            Assert.Equal({"1,3", "13,3", "1,20", "1,37", "1,64"}, pictures.Select(Function(x) CType(x.Anchor, HSSFClientAnchor).Col1 & "," & CType(x.Anchor, HSSFClientAnchor).Row1).ToArray())
+        End Using
+    End Sub
+
+End Class
