@@ -396,6 +396,7 @@ Public Class Form3
         End If
 
         ' The bitmap is kept in streamc3 for the Excel export in Button2.
+        streamc3.SetLength(0)
         Chart1.SaveImage(streamc3, Imaging.ImageFormat.Bmp)
 
     End Sub
@@ -535,6 +536,7 @@ Public Class Form3
         End If
 
         ' The bitmap is kept in streamc4. Button2 needs both streams to be non-empty.
+        streamc4.SetLength(0)
         Chart2.SaveImage(streamc4, Imaging.ImageFormat.Bmp)
 
     End Sub
