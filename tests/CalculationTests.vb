@@ -109,6 +109,15 @@ Public Class CalculationTests
             p.Button1.PerformClick()
             Assert.Equal({"1", "2"}, pj_yearcost.Cast(Of String()).Where(Function(v) v(0) = "").Select(Function(v) v(1)).ToArray())
             Assert.Equal(2, pj_monthlycost.Cast(Of String()).Count(Function(v) v(0) = ""))
+
+            ' The building type's load ratio and the schedule reach the results.
+            Dim heating As Double = Val(p.DataGridView3(6, 0).Value)
+            Dim cooling As Double = Val(p.DataGridView3(3, 0).Value)
+            p.ComboBox3.SelectedItem = "House"
+            p.DataGridView1(12, 2).Value = False
+            p.Button1.PerformClick()
+            Assert.Equal(heating / 0.8, Val(p.DataGridView3(6, 0).Value), 0)
+            Assert.True(Val(p.DataGridView3(3, 0).Value) < cooling)
             p.Close()
         End Using
         f.Hide()
