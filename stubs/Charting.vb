@@ -14,29 +14,21 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Square
         Circle
         Diamond
-        Triangle
-        Cross
     End Enum
 
     Public Enum GradientStyle
         None
-        LeftRight
         TopBottom
     End Enum
 
     Public Enum Docking
         Top
-        Right
-        Bottom
         Left
     End Enum
 
     Public Enum TextOrientation
         Auto
-        Horizontal
         Rotated90
-        Rotated270
-        Stacked
     End Enum
 
     Public MustInherit Class ChartNamedElement
@@ -113,7 +105,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
     Public Class Legend
         Inherits ChartNamedElement
         Public Property Alignment As StringAlignment = StringAlignment.Near
-        Public Property Docking As Docking = Docking.Right
+        Public Property Docking As Docking = Docking.Top
         Public Property BackColor As Color = Color.Transparent
     End Class
 
@@ -212,7 +204,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
         Private Sub Render(ByVal g As Graphics, ByVal bounds As Rectangle)
             If BackGradientStyle <> GradientStyle.None AndAlso Not BackSecondaryColor.IsEmpty AndAlso bounds.Width > 0 AndAlso bounds.Height > 0 Then
-                Using brush As New Drawing2D.LinearGradientBrush(bounds, BackColor, BackSecondaryColor, If(BackGradientStyle = GradientStyle.TopBottom, 90.0F, 0.0F))
+                Using brush As New Drawing2D.LinearGradientBrush(bounds, BackColor, BackSecondaryColor, 90.0F)
                     g.FillRectangle(brush, bounds)
                 End Using
             Else

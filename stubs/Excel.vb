@@ -5,9 +5,7 @@ Namespace Excel
 
     Public Enum XlDirection
         xlDown = -4121
-        xlToLeft = -4159
         xlToRight = -4161
-        xlUp = -4162
     End Enum
 
     <ProgId("Excel.Application")>
@@ -155,12 +153,6 @@ Namespace Excel
                 End If
                 If sheet Is Nothing Then Throw New COMException("No sheet " & CStr(index))
                 Return New Worksheet(owner, sheet)
-            End Get
-        End Property
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return owner.book.NumberOfSheets
             End Get
         End Property
 
@@ -338,9 +330,7 @@ Namespace Excel
             Dim dr As Integer = 0, dc As Integer = 0
             Select Case Direction
                 Case XlDirection.xlDown : dr = 1
-                Case XlDirection.xlUp : dr = -1
                 Case XlDirection.xlToRight : dc = 1
-                Case XlDirection.xlToLeft : dc = -1
             End Select
             Dim r As Integer = row1, c As Integer = col1
             Dim inside = Function(rr As Integer, cc As Integer) rr >= 1 AndAlso rr <= 65536 AndAlso cc >= 1 AndAlso cc <= 256

@@ -133,12 +133,6 @@ Namespace MSXML2
             Return nodes(index)
         End Function
 
-        Public ReadOnly Property length As Integer
-            Get
-                Return nodes.Count
-            End Get
-        End Property
-
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return nodes.GetEnumerator()
         End Function
