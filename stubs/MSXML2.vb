@@ -93,16 +93,8 @@ Namespace MSXML2
             End Set
         End Property
 
-        Public Property nodeValue As Object Implements IXMLDOMNode.nodeValue
-            Get
-                Return node.Value
-            End Get
-            Set(ByVal newValue As Object)
-                node.Value = CStr(newValue)
-            End Set
-        End Property
-
-        Public Property value As Object Implements IXMLDOMAttribute.value
+        ''' <summary>An attribute's value is its node value.</summary>
+        Public Property nodeValue As Object Implements IXMLDOMNode.nodeValue, IXMLDOMAttribute.value
             Get
                 Return node.Value
             End Get
