@@ -34,6 +34,13 @@ Public Class Form7
             MsgBox("Please Input the Project Name!!")
             Exit Sub
         End If
+        ' A new project takes a name that the history does not hold yet (0 once, -2 more often),
+        ' as pjxmlfileedit(…, 1) asks; an edit keeps its own name.
+        Dim found As Integer = If(editpjflag, -1, New projectinformation().pjxmlfilereadonenode(TextBox1.Text.Trim()))
+        If found = 0 Or found = -2 Then
+            MsgBox("The Project Name '" + TextBox1.Text.Trim() + "' Is Already in the History List!!")
+            Exit Sub
+        End If
 
         pjname = TextBox1.Text.Trim()
         createdate = TextBox2.Text

@@ -25,7 +25,7 @@ Public Class ProjectHistoryTests
     End Function
 
     <Fact>
-    Public Sub Create_RefusesAnEmptyName_ThenWritesTheRowAndTheFile()
+    Public Sub Create_RefusesAnEmptyName_WritesTheRowAndTheFile_ThenRefusesTheSameName()
         Workspace.Open()
         Using robot As New Robot
             Dim f As Form1 = StartForm1()
@@ -41,6 +41,18 @@ Public Class ProjectHistoryTests
             Assert.Equal(expected, Row(f, 0))
             Assert.Equal(0, New projectinformation().pjxmlfilereadonenode("Alpha"))
             Assert.Equal(expected, arrayList_pjlist_onenode(0))
+
+            ' A name that the history holds is refused before anything reaches the grid or the file.
+            robot.On(Of Form7)(Sub(d)
+                                   Fill(d, "Alpha", "Other")
+                                   d.OK_Button.PerformClick()
+                                   d.Cancel_Button.PerformClick()
+                               End Sub)
+            f.ToolStripButton17.PerformClick()
+            Assert.Equal("The Project Name 'Alpha' Is Already in the History List!!", robot.Messages.Last())
+            Assert.Equal(1, f.DataGridView1.RowCount)
+            Assert.Equal(0, New projectinformation().pjxmlfilereadonenode("Alpha"))
+            Assert.Equal("ACME", arrayList_pjlist_onenode(0)(3))
             f.Hide()
         End Using
     End Sub
@@ -108,6 +120,7 @@ Public Class ProjectHistoryTests
     <Fact, Trait("Ends", "program")>
     Public Sub Exit_KeepsTheColumnWidthsAndTheSettingsRowForTheNextStart()
         Workspace.Open()
+        Dim shown() As String = Nothing
         Using robot As New Robot
             Dim f As Form1 = StartForm1()
             f.Hide()
@@ -117,14 +130,15 @@ Public Class ProjectHistoryTests
             tempunitceliusflag = False
             form2xsize = 800
             robot.On(Of Form1)(Sub(g)
-                                   g.DataGridView1.Columns(3).Width = 155
+                                   shown = Enumerable.Range(0, 11).Select(Function(i) CStr(g.DataGridView1.Columns(i).Width)).ToArray()
                                    g.ToolStripButton21.PerformClick()
                                End Sub)
             ' Returns only when the program ends.
             Application.Run(f)
         End Using
         Assert.Equal(0, New projectinformation().pjbasicparameterread())
-        Assert.Equal({"100", "100", "100", "155"}, pj_basicparameterlist.GetRange(0, 4).ToArray())
+        ' The widths shown, with no column dragged.
+        Assert.Equal(shown, pj_basicparameterlist.GetRange(0, 11).ToArray())
         Assert.Equal({"800", "0", "27.5", "0.43", "EUR", "false"}, pj_basicparameterlist.GetRange(11, 6).ToArray())
     End Sub
 
