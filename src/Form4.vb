@@ -13,8 +13,18 @@ Public Class Form4
         Next
         If ComboBox2.Items.Count > 0 Then ComboBox2.SelectedIndex = 0
         ComboBox1.SelectedIndex = 0
-        ' Adding to the last workbook needs one written in this session.
-        CheckBox1.Enabled = previous_exported_xsl_file <> ""
+        Offeradd()
+    End Sub
+
+    ''' <summary>Adding to the last workbook needs one written in this session, and a pattern that
+    ''' adds sheets: pattern 0 writes a workbook of its own.</summary>
+    Private Sub Offeradd()
+        CheckBox1.Enabled = previous_exported_xsl_file <> "" AndAlso ComboBox1.SelectedIndex > 0
+        If Not CheckBox1.Enabled Then CheckBox1.Checked = False
+    End Sub
+
+    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
+        Offeradd()
     End Sub
 
     Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
@@ -63,7 +73,7 @@ Public Class Form4
         ' The export sets executecount to -1 when it could not open the workbook.
         If executecount <> -1 Then
             previous_exported_xsl_file = exported_xsl_file
-            CheckBox1.Enabled = True
+            Offeradd()
             MsgBox("Export of Temperature Data Has Been Completed!!" + vbCrLf + exported_xsl_file)
         End If
     End Sub

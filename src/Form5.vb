@@ -10,6 +10,8 @@ Public Class Form5
     Private Sub Form5_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         form5openflag = False
         TextBox1.Text = "config"
+        ' Import reads the workbook chosen last, in this opening or an earlier one.
+        TextBox2.Text = filename_xsl_for_import
         Refreshlist()
     End Sub
 
@@ -113,6 +115,11 @@ Public Class Form5
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        ' An empty area would remove the whole country.
+        If ComboBox2.Text.Trim() = "" Then
+            MsgBox("Please Select the Area!!")
+            Exit Sub
+        End If
         Remove(ComboBox2.Text.Trim())
     End Sub
 

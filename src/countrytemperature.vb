@@ -495,6 +495,8 @@ Public Class countrytemperature
                 ' workbook cannot lose its last sheet.
                 xlSheet = xlApp.ActiveSheet
                 xlSheet.Name = XWS
+                ' A sheet added to this workbook later follows this one.
+                previouscitysheet = XWS
 
                 For Each xsht As Object In xlSheets
                     Dim ws As String = xsht.Name

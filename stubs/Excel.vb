@@ -56,7 +56,9 @@ Namespace Excel
 
         Public Function Open(ByVal Filename As String, Optional ByVal UpdateLinks As Object = Nothing, Optional ByVal [ReadOnly] As Object = Nothing) As Workbook
             Using file As New FileStream(Filename.Replace("\", "/"), FileMode.Open, FileAccess.Read)
-                Return Track(New Workbook(app, New HSSFWorkbook(file), Filename))
+                Dim book As Workbook = Track(New Workbook(app, New HSSFWorkbook(file), Filename))
+                book.openedreadonly = [ReadOnly] IsNot Nothing AndAlso CBool([ReadOnly])
+                Return book
             End Using
         End Function
 
@@ -82,6 +84,7 @@ Namespace Excel
         Friend ReadOnly book As HSSFWorkbook
         Friend FullName As String
         Friend active As ISheet
+        Friend openedreadonly As Boolean
         Private ReadOnly fills As New Dictionary(Of Short, ICellStyle)
 
         Friend Sub New(ByVal owner As Application, ByVal workbook As HSSFWorkbook, ByVal filename As String)
@@ -113,7 +116,8 @@ Namespace Excel
         End Sub
 
         Public Sub Close(Optional ByVal SaveChanges As Object = Nothing, Optional ByVal Filename As Object = Nothing)
-            If SaveChanges IsNot Nothing AndAlso CBool(SaveChanges) Then
+            ' A workbook opened read-only is never written.
+            If SaveChanges IsNot Nothing AndAlso CBool(SaveChanges) AndAlso Not openedreadonly Then
                 SaveAs(If(Filename Is Nothing, FullName, Filename))
             End If
             app.books.Remove(Me)

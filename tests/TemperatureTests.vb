@@ -35,20 +35,40 @@ Public Class TemperatureTests
     End Function
 
     <Fact>
-    Public Sub Import_TwoAreasOfANewCountry_ThenExportPattern3_ReadsBackEqual()
+    Public Sub Import_TwoAreasOfANewCountry_LeavesTheWorkbook_ThenExportPattern3_ReadsBackEqual()
         Workspace.Open()
-        filename_xsl_for_import = MakeWorkbook({"Osaka", "Sapporo"})
+        Dim workbook As String = MakeWorkbook({"Osaka", "Sapporo"})
+        Dim bytes() As Byte = File.ReadAllBytes(workbook)
         Using robot As New Robot
-            Dim f As New Form5
-            f.Show()
+            Dim main As Form1 = StartForm1()
+            main.ToolStripButton23.PerformClick()
+            Dim f As Form5 = Application.OpenForms.OfType(Of Form5).Last()
+            robot.ChooseFile(f.OpenFileDialog2, workbook)
+            f.Button2.PerformClick()
             Dim osaka As Object(,) = Import(f, "Japan", "Osaka")
             Import(f, "Japan", "Sapporo")
             Assert.Equal({"New Country 'Japan' and Area 'Osaka' Have Been Imported!!", "New Area 'Sapporo' Has Been Imported into 'Japan'!!"}, robot.Messages)
             Assert.Equal({"Japan"}, f.ComboBox1.Items.Cast(Of String).ToArray())
             Assert.Equal({"Osaka", "Sapporo"}, f.ComboBox2.Items.Cast(Of String).ToArray())
             Assert.Contains("<Country Name=""Japan"" />", File.ReadAllText(nameofcountry_xmlfile))
+            ' The workbook is only read.
+            Assert.Equal(bytes, File.ReadAllBytes(workbook))
+
+            ' Remove Area with no area chosen removes nothing.
+            f.ComboBox2.Text = ""
+            f.Button4.PerformClick()
+            Assert.Equal("Please Select the Area!!", robot.Messages.Last())
+            Assert.Contains("<Country Name=""Japan"" />", File.ReadAllText(nameofcountry_xmlfile))
+            Assert.Contains("Sapporo", File.ReadAllText(capitalofcountrytemp_xmlfile & "J.xml"))
             f.Close()
             Assert.False(form5openflag)
+
+            ' Opened again, Form5 shows the workbook that Import reads.
+            main.ToolStripButton23.PerformClick()
+            f = Application.OpenForms.OfType(Of Form5).Last()
+            Assert.Equal(workbook, f.TextBox2.Text)
+            f.Close()
+            main.Hide()
 
             Dim ctry As New countrytemperature
             exported_xsl_file = Path.Combine(currentdir, "export.xls")
@@ -68,7 +88,7 @@ Public Class TemperatureTests
     End Sub
 
     <Fact>
-    Public Sub Export_EveryPattern_WritesTheSheetsOfTheClimateFile_AndAddsToTheLastWorkbook()
+    Public Sub Export_EveryPatternThroughForm4_AndAddsToTheLastWorkbookWithoutLosingASheet()
         Workspace.Open()
         Dim ctry As New countrytemperature
         ctry.xcelsheetred(MakeWorkbook({"Osaka", "Sapporo"}), "Osaka")
@@ -77,28 +97,37 @@ Public Class TemperatureTests
         arrayList_country.Add("Japan")
         ctry.xcelsheetred(Path.Combine(currentdir, "areas.xls"), "Sapporo")
         ctry.xmlimport("Japan", "Sapporo", False, capitalofcountrytemp_xmlfile & "J.xml")
-        selectedcountry = "Japan"
-        selectedcity = "Sapporo"
+        File.WriteAllText(nameofcountry_xmlfile, "<ArrayOfCountry><Country Name=""Japan"" /></ArrayOfCountry>")
+        previous_exported_xsl_file = ""
 
-        Dim sheets = Function(pattern As Integer, add As Boolean) As String
-                         If Not add Then
-                             exported_xsl_file = Path.Combine(currentdir, "p" & pattern & ".xls")
-                             previouscitysheet = ""
-                         End If
-                         sameexlfileflag = add
-                         ctry.exportdata_byexl(pattern, "Japan", selectedcity)
-                         Using stream As New FileStream(exported_xsl_file, FileMode.Open)
-                             Dim book As New HSSFWorkbook(stream)
-                             Return String.Join(",", Enumerable.Range(0, book.NumberOfSheets).Select(Function(i) book.GetSheetAt(i).SheetName & ":" & book.GetSheetAt(i).LastRowNum))
-                         End Using
-                     End Function
-        Dim hours As Integer = If(Date.IsLeapYear(Now.Year), 8784, 8760)
-        Assert.Equal("City:" & hours, sheets(0, False))
-        Assert.Equal("Osaka:48,Sapporo:48", sheets(1, False))
-        Assert.Equal("Osaka:48,Sapporo:48", sheets(2, False))
-        Assert.Equal("Sapporo:48", sheets(3, False))
-        selectedcity = "Osaka"
-        Assert.Equal("Sapporo:48,Osaka:48", sheets(3, True))
+        Using robot As New Robot
+            Dim main As Form1 = StartForm1()
+            main.ToolStripButton22.PerformClick()
+            Dim f As Form4 = Application.OpenForms.OfType(Of Form4).Last()
+            Dim sheets = Function(pattern As Integer, area As String, add As Boolean) As String
+                             f.ComboBox1.SelectedIndex = pattern
+                             f.ComboBox3.SelectedItem = area
+                             f.CheckBox1.Checked = add
+                             If Not add Then robot.ChooseFile(f.SaveFileDialog1, Path.Combine(currentdir, "p" & pattern & ".xls"))
+                             f.Button1.PerformClick()
+                             Assert.Equal("Export of Temperature Data Has Been Completed!!" & vbCrLf & exported_xsl_file, robot.Messages.Last())
+                             Using stream As New FileStream(exported_xsl_file, FileMode.Open)
+                                 Dim book As New HSSFWorkbook(stream)
+                                 Return String.Join(",", Enumerable.Range(0, book.NumberOfSheets).Select(Function(i) book.GetSheetAt(i).SheetName & ":" & book.GetSheetAt(i).LastRowNum))
+                             End Using
+                         End Function
+            Assert.False(f.CheckBox1.Enabled)
+            Dim hours As Integer = If(Date.IsLeapYear(Now.Year), 8784, 8760)
+            Assert.Equal("City:" & hours, sheets(0, "Osaka", False))
+            ' Pattern 0 writes a workbook of its own, so it adds to none.
+            Assert.False(f.CheckBox1.Enabled)
+            Assert.Equal("City:" & hours & ",Sapporo:48", sheets(3, "Sapporo", True))
+            Assert.Equal("Osaka:48,Sapporo:48", sheets(1, "Osaka", False))
+            Assert.Equal("Osaka:48,Sapporo:48", sheets(2, "Osaka", False))
+            Assert.Equal("Osaka:48,Sapporo:48,Osaka1:48", sheets(3, "Osaka", True))
+            f.Close()
+            main.Hide()
+        End Using
     End Sub
 
     <Fact>
