@@ -529,9 +529,9 @@ Public Class Form1
     '--------------------------------------------------------------------
     Private Sub ToolStripButton25_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton25.Click
 
-        ' Clears pjname so a name from an earlier selection is not carried into the new page.
+        ' Clears the project header so nothing of an earlier selection is carried into the new page.
         calculationmode = "model base"
-        pjname = ""
+        Clearprojectheader()
         Dim f2 As New Form2
 
         f2.Show()
@@ -540,14 +540,26 @@ Public Class Form1
     '-----------------------------------------------------------------------------
     Private Sub ToolStripButton24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton24.Click
 
-        ' Clears pjname so a name from an earlier selection is not carried into the new page.
+        ' Clears the project header so nothing of an earlier selection is carried into the new page.
         calculationmode = "parameter base"
-        pjname = ""
+        Clearprojectheader()
 
         Dim f2 As New Form2
 
         f2.Show()
 
+    End Sub
+    ''' <summary>The header values that exceltable writes into a report, empty for a page with no project.</summary>
+    Private Sub Clearprojectheader()
+        pjname = ""
+        createdate = ""
+        editdate = ""
+        customername = ""
+        installdate = ""
+        commissioningdate = ""
+        caldescription = ""
+        personincharge = ""
+        remark = ""
     End Sub
     '-----------------------------------------------------------------------------
     Private Sub ToolStripButton23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton23.Click

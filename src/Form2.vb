@@ -5,8 +5,9 @@
 ''' </summary>
 Public Class Form2
 
-    ''' <summary>Heating-to-cooling load ratio of each building type.</summary>
-    Dim buildingblr As New Dictionary(Of String, Single) From {{"Office", 0.8}, {"Shop", 0.6}, {"Restaurant", 0.5}, {"House", 1.0}, {"EvercoolRoom", 0}}
+    ''' <summary>Heating-to-cooling load ratio of each building type, in the order of the names.</summary>
+    Dim buildingnames() As String = {"Office", "Shop", "Restaurant", "House", "EvercoolRoom"}
+    Dim buildingblrs() As Single = {0.8, 0.6, 0.5, 1.0, 0}
     ''' <summary>The fixed ends of the temperature bands: the cooling bands end at the top one,
     ''' the heating bands start at the bottom one.</summary>
     Const bandtop As Integer = 50
@@ -16,10 +17,13 @@ Public Class Form2
     Dim ctry As New countrytemperature
     Dim model As New modeldata
     Dim loaded As Boolean
-    Dim calculated As Boolean
-    ' The page's project and mode: a page opened later changes the shared ones.
+    ''' <summary>The number of cases that the last Calculate worked out, which the report writes; 0 before.</summary>
+    Dim calculated As Integer
+    ' The page's project, mode and header: a page opened, or a project created or edited, later
+    ' changes the shared ones.
     Dim pagename As String = pjname
     Dim pagemode As String = calculationmode
+    Dim pageheader() As String = {createdate, editdate, customername, installdate, commissioningdate, caldescription, personincharge, remark}
 
     Private Sub Form2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = "Calculation Page: " + If(pjname = "", "(new page)", pjname) + " [" + calculationmode + "]"
@@ -46,18 +50,19 @@ Public Class Form2
             ComboBox6.Visible = False
         End If
 
-        Dim unit As String = If(tempunitceliusflag, "°C", "°F")
-        Label7.Text = unit
-        Label8.Text = unit
-        Label9.Text = "Load-flat Temp (" + unit + ")"
-        Label10.Text = "Capacity-flat Temp (" + unit + ")"
-
         Dim pj As New projectinformation
         If pjname <> "" AndAlso pj.pjxmlsetdataread(projectdataFilename, pjname, False) = 0 Then
             Showvalues()
         Else
             Showdefaults()
         End If
+
+        ' The unit that the page calculates in: a project's own, loaded above.
+        Dim unit As String = If(tempunitceliusflag, "°C", "°F")
+        Label7.Text = unit
+        Label8.Text = unit
+        Label9.Text = "Load-flat Temp (" + unit + ")"
+        Label10.Text = "Capacity-flat Temp (" + unit + ")"
         Showsettings()
         loaded = True
     End Sub
@@ -268,10 +273,18 @@ Public Class Form2
     Private Sub Gatherinputs()
         pjname = pagename
         calculationmode = pagemode
+        createdate = pageheader(0)
+        editdate = pageheader(1)
+        customername = pageheader(2)
+        installdate = pageheader(3)
+        commissioningdate = pageheader(4)
+        caldescription = pageheader(5)
+        personincharge = pageheader(6)
+        remark = pageheader(7)
         selectedcountry = ComboBox1.Text
         selectedcity = ComboBox2.Text
         buildingtype = ComboBox3.Text
-        Blr = buildingblr(buildingtype)
+        Blr = buildingblrs(Array.IndexOf(buildingnames, buildingtype))
         setload = ComboBox4.Text.Trim
         startcool = TextBox1.Text
         startheat = TextBox2.Text
@@ -335,6 +348,7 @@ Public Class Form2
             Exit Sub
         End If
         Gatherinputs()
+        calculated = 0
         Dim evercool As Boolean = buildingtype = "EvercoolRoom"
 
         ' A room cooled all year counts every band; otherwise the cooling bands start at Tac.
@@ -410,15 +424,16 @@ Public Class Form2
             Dim years(14) As String
             years(0) = pjname
             years(1) = listno
+            ' The comparison (Form3) draws these in thousands of the currency.
             For y As Integer = 0 To 12
-                years(y + 2) = (initial + cost * y).ToString
+                years(y + 2) = ((initial + cost * y) / 1000).ToString
             Next
             yearcost.Add(years)
             Dim months(13) As String
             months(0) = pjname
             months(1) = listno
             For m As Integer = 0 To 11
-                months(m + 2) = ((monthdata(m, 1) + monthdata(m, 4)) / 1000 * electricfee).ToString
+                months(m + 2) = ((monthdata(m, 1) + monthdata(m, 4)) / 1000 * electricfee / 1000).ToString
                 For q As Integer = 0 To 6
                     monthtotal(m, q, r) = monthdata(m, q)
                 Next
@@ -452,11 +467,11 @@ Public Class Form2
 
         Dim selected As Integer = If(DataGridView3.CurrentCell Is Nothing, 0, DataGridView3.CurrentCell.RowIndex)
         Drawcharts(cases, selected)
-        calculated = True
+        calculated = cases
     End Sub
 
-    ''' <summary>Draws one chart and keeps its picture in stream for the report.</summary>
-    Private Sub Drawchart(ByVal chart As DataVisualization.Charting.Chart, ByVal title As String, ByVal axis As String, ByVal labels() As String, ByVal series As Dictionary(Of String, Single()), ByVal kind As DataVisualization.Charting.SeriesChartType, ByVal stream As IO.MemoryStream)
+    ''' <summary>Clears a chart and gives it its area, title and legend.</summary>
+    Private Sub Chartbase(ByVal chart As DataVisualization.Charting.Chart, ByVal title As String, ByVal axis As String)
         chart.Series.Clear()
         chart.ChartAreas.Clear()
         chart.Legends.Clear()
@@ -472,44 +487,70 @@ Public Class Form2
         Dim legend As New DataVisualization.Charting.Legend
         legend.Name = "Legend1"
         chart.Legends.Add(legend)
-        For Each s As KeyValuePair(Of String, Single()) In series
-            Dim data As New DataVisualization.Charting.Series
-            data.Name = s.Key
-            data.ChartType = kind
-            chart.Series.Add(data)
-            data.Points.DataBindXY(labels, New IEnumerable() {s.Value})
-        Next
+    End Sub
+
+    ''' <summary>Adds one column series of values over labels.</summary>
+    Private Sub Chartseries(ByVal chart As DataVisualization.Charting.Chart, ByVal name As String, ByVal labels() As String, ByVal values() As Single)
+        Dim data As New DataVisualization.Charting.Series
+        data.Name = name
+        data.ChartType = DataVisualization.Charting.SeriesChartType.Column
+        chart.Series.Add(data)
+        data.Points.DataBindXY(labels, New IEnumerable() {values})
+    End Sub
+
+    ''' <summary>Keeps the chart's picture in stream for the report.</summary>
+    Private Sub Chartsave(ByVal chart As DataVisualization.Charting.Chart, ByVal stream As IO.MemoryStream)
         stream.SetLength(0)
         chart.SaveImage(stream, Imaging.ImageFormat.Png)
     End Sub
 
-    Private Sub Drawcharts(ByVal cases As Integer, ByVal selected As Integer)
-        Dim column As DataVisualization.Charting.SeriesChartType = DataVisualization.Charting.SeriesChartType.Column
-        Dim bands = Function(low As Integer, high As Integer) Enumerable.Range(low, high - low + 1).Select(Function(t) t.ToString).ToArray()
-        Dim hours = Function(counts() As Integer) counts.Select(Function(n) CSng(n)).ToArray()
-
-        Drawchart(Chart1, "Cooling Hours per Temperature Band", "°C", bands(mintemp_c, maxtemp_c), New Dictionary(Of String, Single()) From {{"Hours", hours(temparray_c)}}, column, stream1)
-        Drawchart(Chart2, "Heating Hours per Temperature Band", "°C", bands(mintemp_h, maxtemp_h), New Dictionary(Of String, Single()) From {{"Hours", hours(temparray_h)}}, column, stream2)
-
-        Dim monthly As New Dictionary(Of String, Single())
-        For Each q As Integer In {0, 1, 3, 4}
-            monthly.Add(monthlabel(q) + " (kWh)", Enumerable.Range(0, 12).Select(Function(m) monthtotal(m, q, selected) / 1000).ToArray())
+    ''' <summary>The hours of each whole degree from low up, a column each.</summary>
+    Private Sub Bandchart(ByVal chart As DataVisualization.Charting.Chart, ByVal title As String, ByVal low As Integer, ByVal counts() As Integer, ByVal stream As IO.MemoryStream)
+        Dim labels(counts.Length - 1) As String
+        Dim hours(counts.Length - 1) As Single
+        For i As Integer = 0 To counts.Length - 1
+            labels(i) = (low + i).ToString
+            hours(i) = counts(i)
         Next
-        Drawchart(Chart3, "Monthly Loads and Energy of Case " + (selected + 1).ToString, "Month", monthname, monthly, column, stream3)
+        Chartbase(chart, title, "°C")
+        Chartseries(chart, "Hours", labels, hours)
+        Chartsave(chart, stream)
+    End Sub
+
+    Private Sub Drawcharts(ByVal cases As Integer, ByVal selected As Integer)
+        Bandchart(Chart1, "Cooling Hours per Temperature Band", mintemp_c, temparray_c, stream1)
+        Bandchart(Chart2, "Heating Hours per Temperature Band", mintemp_h, temparray_h, stream2)
+
+        Chartbase(Chart3, "Monthly Loads and Energy of Case " + (selected + 1).ToString, "Month")
+        For Each q As Integer In {0, 1, 3, 4}
+            Dim values(11) As Single
+            For m As Integer = 0 To 11
+                values(m) = monthtotal(m, q, selected) / 1000
+            Next
+            Chartseries(Chart3, monthlabel(q) + " (kWh)", monthname, values)
+        Next
+        Chartsave(Chart3, stream3)
 
         ' Side by side only when there are cases to compare; the report leaves it out otherwise.
         If cases > 1 Then
-            Dim listnos() As String = Enumerable.Range(1, cases).Select(Function(n) n.ToString).ToArray()
-            Dim energy As New Dictionary(Of String, Single()) From {
-                {"Cooling Energy (kWh)", Enumerable.Range(0, cases).Select(Function(r) CSng(Val(extable3(r, 4)))).ToArray()},
-                {"Heating Energy (kWh)", Enumerable.Range(0, cases).Select(Function(r) CSng(Val(extable3(r, 7)))).ToArray()}}
-            Drawchart(Chart4, "Annual Energy of the Cases", "Case", listnos, energy, column, stream4)
+            Dim listnos(cases - 1) As String
+            Dim cooling(cases - 1) As Single
+            Dim heating(cases - 1) As Single
+            For r As Integer = 0 To cases - 1
+                listnos(r) = (r + 1).ToString
+                cooling(r) = Val(extable3(r, 4))
+                heating(r) = Val(extable3(r, 7))
+            Next
+            Chartbase(Chart4, "Annual Energy of the Cases", "Case")
+            Chartseries(Chart4, "Cooling Energy (kWh)", listnos, cooling)
+            Chartseries(Chart4, "Heating Energy (kWh)", listnos, heating)
+            Chartsave(Chart4, stream4)
         Else
             Chart4.Series.Clear()
             stream4.SetLength(0)
         End If
 
-        Drawchart(Chart5, "Year-round Temperature Distribution", "°C", bands(bandbottom, bandtop), New Dictionary(Of String, Single()) From {{"Hours", hours(temparray_ch)}}, column, stream5)
+        Bandchart(Chart5, "Year-round Temperature Distribution", bandbottom, temparray_ch, stream5)
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -528,7 +569,7 @@ Public Class Form2
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        If Not calculated Then
+        If calculated = 0 Then
             MsgBox("No Data Is Available, Please Try After 'Calculate'!!")
             Exit Sub
         End If
@@ -544,7 +585,7 @@ Public Class Form2
         Dialog1.sendreport()
         Dialog1.Show()
         Dialog1.Refresh()
-        efp.excel_table_graph(saveexcelFilename, DataGridView3.RowCount)
+        efp.excel_table_graph(saveexcelFilename, calculated)
         Dialog1.Close()
         Dialog1.Dispose()
         Me.Activate()

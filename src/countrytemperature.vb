@@ -85,9 +85,10 @@ Public Class countrytemperature
                                                             ' xw1 counts every record of the area that has a
                                                             ' Month, before the date filter. The weekday below
                                                             ' therefore comes from the record's position in the
-                                                            ' file, not from its Month and Day.
+                                                            ' file, not from its Month and Day: records 1 to 24
+                                                            ' are day 0 (Monday), 25 to 48 day 1, and so on.
                                                             xw1 = xw1 + 1
-                                                            xw = xw1 / 24
+                                                            xw = (xw1 - 1) \ 24
 
                                                             ' A record passes if its month and day lie in either
                                                             ' inclusive window. Each window is tested as start

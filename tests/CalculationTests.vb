@@ -85,12 +85,15 @@ Public Class CalculationTests
             p.Button1.PerformClick()
             Assert.Empty(robot.Messages)
 
-            Assert.InRange(Apf(p, 0), 2, 8)
-            Assert.InRange(Apf(p, 1), 2, 8)
-            Assert.NotEqual(Apf(p, 0), Apf(p, 1))
-            Dim kwh As Double = Val(p.DataGridView3(4, 0).Value) + Val(p.DataGridView3(7, 0).Value)
-            Assert.InRange(Val(p.DataGridView3(11, 0).Value), kwh * 30 - 2, kwh * 30 + 2)
-            Assert.InRange(Val(p.DataGridView3(12, 0).Value), kwh * 0.5 - 0.1, kwh * 0.5 + 0.1)
+            ' Case 1 (compressor type 1) worked out apart from the program from WriteClimate's
+            ' temperatures: Office (Blr 0.8), load 5000 W, 842 cooling hours from 24 °C and 1019
+            ' heating hours up to 16 °C on the weekday schedule: loads and energies (kWh), CSPF, HSPF,
+            ' APF, cost at 30 JPY/kWh, CO2 at 0.5 kg/kWh. Case 2 (type 2) holds the program's APF.
+            Assert.Equal({"1889.1", "623.0", "3.03", "1203.0", "394.7", "0.0", "3.05", "3.04", "30530.2", "508.8"},
+                         Enumerable.Range(3, 10).Select(Function(k) p.DataGridView3(k, 0).Value).ToArray())
+            Assert.Equal(842, temparray_c.Sum())
+            Assert.Equal(1019, temparray_h.Sum())
+            Assert.Equal("5.07", p.DataGridView3(10, 1).Value)
             Assert.Equal(14, p.DataGridView4.RowCount)
             Assert.Equal("Heating Energy", p.DataGridView4(0, 11).Value)
             Assert.Equal(totalHSTE, CSng(Enumerable.Range(0, 12).Sum(Function(m) monthtotal(m, 4, 1))), 0)
@@ -101,9 +104,10 @@ Public Class CalculationTests
             Dim years() As String = pj_yearcost.Cast(Of String()).Last()
             Dim months() As String = pj_monthlycost.Cast(Of String()).Last()
             Assert.Equal({"", "2"}, years.Take(2).ToArray())
+            ' Thousands of the currency, as the comparison draws them.
             Dim cost As Double = Val(p.DataGridView3(11, 1).Value)
-            Assert.InRange(Val(years(14)), cost * 12 - 1, cost * 12 + 1)
-            Assert.InRange(months.Skip(2).Sum(Function(v) Val(v)), cost - 0.1, cost + 0.1)
+            Assert.Equal(cost * 12 / 1000, Val(years(14)), 2)
+            Assert.Equal(cost / 1000, months.Skip(2).Sum(Function(v) Val(v)), 3)
 
             ' Calculating again replaces the page's rows, so its list numbers stay 1 to n.
             p.Button1.PerformClick()
@@ -135,22 +139,14 @@ Public Class CalculationTests
             Assert.Empty(robot.Messages)
             Assert.Equal(2, comptype)
             Assert.True(multitype)
-            Dim modelbase As Double = Apf(p, 0)
-            Assert.InRange(modelbase, 2, 8)
+            ' The ratings of the model OD-50M / ID-50C, whose APF the model-base test pins.
+            Assert.Equal(5.07, Apf(p, 0))
             Assert.Equal(0, stream4.Length)
-
-            ' The model OD-50M / ID-50C carries the same ratings.
-            f.ToolStripButton25.PerformClick()
-            Dim q As Form2 = Page()
-            AddModelCase(q, "ID-50C")
-            q.Button1.PerformClick()
-            Assert.Equal(modelbase, Apf(q, 0))
 
             p.DataGridView3(1, 0).Value = "7"
             p.Button1.PerformClick()
             Assert.Equal("Case 1: The Compressor Type 7 Is Unknown!!", robot.Messages.Single())
             p.Close()
-            q.Close()
         End Using
         f.Hide()
     End Sub
@@ -192,9 +188,13 @@ Public Class CalculationTests
             Dim row() As String = Enumerable.Range(0, 24).Select(Function(k) If(p.DataGridView3(k, 0).Value, "").ToString).ToArray()
             p.Close()
 
+            ' Saved in °C and opened while °F is set: the page shows the unit it calculates in.
+            tempunitceliusflag = False
             f.ToolStripButton19.PerformClick()
             Dim q As Form2 = Page()
             Assert.NotSame(p, q)
+            Assert.Equal({"°C", "°C"}, {q.Label7.Text, q.Label8.Text})
+            Assert.True(tempunitceliusflag)
             Assert.Equal(saved, texts(q))
             Assert.Equal(cooling, Enumerable.Range(0, 168).Select(Function(i) CBool(If(q.DataGridView1(i Mod 24, i \ 24).Value, False))).ToArray())
             Assert.Equal(heating, Enumerable.Range(0, 168).Select(Function(i) CBool(If(q.DataGridView2(i Mod 24, i \ 24).Value, False))).ToArray())
@@ -235,63 +235,97 @@ Public Class CalculationTests
         f.Hide()
     End Sub
 
-    ''' <summary>Hours that tem_analysis counts in all its bands.</summary>
-    Private Shared Function Counted(ByVal windows() As Integer, ByVal days() As Integer, ByVal hours() As Integer) As Integer
-        Dim ctry As New countrytemperature
-        ReDim scheduletable_cool(23, 6)
+    ''' <summary>Hours that Calculate counts in the cooling bands, from -40 °C here, for the cooling
+    ''' periods and a schedule of the given weekdays (Monday 0) and hours (0 to 23).</summary>
+    Private Shared Function Counted(ByVal p As Form2, ByVal periods() As String, ByVal days() As Integer, ByVal hours() As Integer) As Integer
+        p.TextBox1.Text = "-40"
+        p.TextBox6.Text = periods(0)
+        p.TextBox7.Text = periods(1)
+        p.TextBox8.Text = periods(2)
+        p.TextBox9.Text = periods(3)
         For d As Integer = 0 To 6
-            For Each h As Integer In hours
-                scheduletable_cool(h, d) = True
+            For h As Integer = 0 To 23
+                p.DataGridView1(h, d).Value = days.Contains(d) AndAlso hours.Contains(h)
             Next
         Next
-        ctry.tem_analysis("Japan", "Osaka", windows(0), windows(1), windows(2), windows(3), windows(4), windows(5), windows(6), windows(7), days(0), days(1), days(2), days(3), days(4), days(5), days(6), -40, 50, True)
+        p.Button1.PerformClick()
         Return temparray_c.Sum()
     End Function
 
     <Fact>
-    Public Sub TemAnalysis_CountsTheDateWindowsTheScheduleAndOnlyTheChosenArea()
-        Workspace.Open()
-        WriteClimate()
-        Dim everyday() As Integer = {1, 1, 1, 1, 1, 1, 1}
-        Dim allhours() As Integer = Enumerable.Range(0, 24).ToArray()
-        ' One area of two in the country: a year is 8760 hours, not those of both areas.
-        Assert.Equal(8760, Counted({1, 1, 12, 31, 0, 0, 0, 0}, everyday, allhours))
-        Assert.Equal(30 * 24, Counted({6, 1, 6, 30, 0, 0, 0, 0}, everyday, allhours))
-        Assert.Equal((30 + 31) * 24, Counted({6, 1, 6, 30, 8, 1, 8, 31}, everyday, allhours))
-        Assert.Equal(15 * 24 + 10 * 24, Counted({6, 16, 6, 30, 8, 22, 8, 31}, everyday, allhours))
-        Assert.Equal(30 * 2, Counted({6, 1, 6, 30, 0, 0, 0, 0}, everyday, {8, 17}))
-        Assert.InRange(Counted({6, 1, 6, 30, 0, 0, 0, 0}, {1, 0, 0, 0, 0, 0, 0}, allhours), 4 * 24, 5 * 24)
+    Public Sub Calculate_CountsThePeriodsTheScheduleTheWeekdayAndOnlyTheChosenArea()
+        Dim f As Form1 = Start()
+        Using robot As New Robot
+            f.ToolStripButton25.PerformClick()
+            Dim p As Form2 = Page()
+            AddModelCase(p, "ID-25W")
+            Dim everyday() As Integer = {0, 1, 2, 3, 4, 5, 6}
+            Dim allhours() As Integer = Enumerable.Range(0, 24).ToArray()
+            ' One area of two in the country: a year is 8760 hours, not those of both areas.
+            Assert.Equal(8760, Counted(p, {"1/1", "12/31", "", ""}, everyday, allhours))
+            Assert.Equal((30 + 31) * 24, Counted(p, {"6/1", "6/30", "8/1", "8/31"}, everyday, allhours))
+            Assert.Equal(30 * 2, Counted(p, {"6/1", "6/30", "", ""}, everyday, {8, 17}))
+            ' The data's first day is day 0, a Monday, as are days 7, 14, ..., 364: 53 whole Mondays.
+            Assert.Equal(53 * 24, Counted(p, {"1/1", "12/31", "", ""}, {0}, allhours))
+            Assert.Empty(robot.Messages)
+            p.Close()
+        End Using
+        f.Hide()
     End Sub
 
+    ''' <summary>A cell's text on a report's Calculation sheet, "" for no cell.</summary>
+    Private Shared Function Cells(ByVal report As String, ByVal rows() As Integer, ByVal column As Integer) As String()
+        Using stream As New FileStream(report, FileMode.Open)
+            Dim sheet = New HSSFWorkbook(stream).GetSheet("Calculation")
+            Return rows.Select(Function(r) If(sheet.GetRow(r)?.GetCell(column)?.ToString(), "")).ToArray()
+        End Using
+    End Function
+
     <Fact>
-    Public Sub Report_HoldsTheProjectInputsCasesMonthlyResultsAndCharts()
+    Public Sub Report_HoldsTheInputsTheCalculatedCasesMonthlyResultsAndCharts_AndOnlyThePagesOwnHeader()
         Dim f As Form1 = Start()
         Dim report As String = Path.Combine(currentdir, "report.xls")
+        Dim alpha As String = Path.Combine(currentdir, "alpha.xls")
+        Dim header() As String = {"Alpha", "2026/01/05", "2026/01/06", "ACME", "2026/02/01", "2026/03/01", "model base", "two rooms", "Suzuki", "note"}
+        Dim headerrows() As Integer = Enumerable.Range(6, 10).ToArray()
         Using robot As New Robot
+            ' A project's page stays open while a new page is calculated and reported.
+            f.DataGridView1.Rows.Add(New Object() {1}.Concat(header).ToArray())
+            selectedrow = 0
+            f.ToolStripButton19.PerformClick()
+            Dim a As Form2 = Page()
             f.ToolStripButton25.PerformClick()
             Dim p As Form2 = Page()
             AddModelCase(p, "ID-25W")
             AddModelCase(p, "ID-50C")
             p.Button1.PerformClick()
+            ' A case added after Calculate is not reported.
+            AddModelCase(p, "ID-50C")
             robot.ChooseFile(p.SaveFileDialog1, report)
             p.Button3.PerformClick()
             Assert.Equal("Excel Report File Has Been Completed!!", robot.Messages.Single())
             p.Close()
+            Assert.Equal({"", "", "", "", "", "", "model base", "", "", ""}, Cells(report, headerrows, 3))
+            Assert.Equal({"Osaka"}, Cells(report, {7}, 12))
+            Assert.Equal({"6/1"}, Cells(report, {8}, 10))
+            Assert.Equal({"ID-25W", "ID-50C", ""}, Cells(report, {30, 31, 32}, 3))
+            Assert.Equal(CStr(extable3(1, 10)), Cells(report, {31}, 11)(0))
+            Assert.Equal({"Heating Energy", "Heater Energy", ""}, Cells(report, {75, 76, 78}, 2))
+            Assert.Equal(CStr(extable5(11, 2)), Cells(report, {75}, 5)(0))
+            Using stream As New FileStream(report, FileMode.Open)
+                Dim pictures = CType(New HSSFWorkbook(stream).GetSheet("Graph").DrawingPatriarch, HSSFPatriarch).Children.OfType(Of HSSFPicture)()
+                Assert.Equal({"1,3", "13,3", "1,20", "1,37", "1,64"}, pictures.Select(Function(x) CType(x.Anchor, HSSFClientAnchor).Col1 & "," & CType(x.Anchor, HSSFClientAnchor).Row1).ToArray())
+            End Using
+
+            ' The project's page reports its own header.
+            AddModelCase(a, "ID-25W")
+            a.Button1.PerformClick()
+            robot.ChooseFile(a.SaveFileDialog1, alpha)
+            a.Button3.PerformClick()
+            a.Close()
+            Assert.Equal(header, Cells(alpha, headerrows, 3))
         End Using
         f.Hide()
-        Using stream As New FileStream(report, FileMode.Open)
-            Dim book As New HSSFWorkbook(stream)
-            Dim sheet = book.GetSheet("Calculation")
-            Assert.Equal("model base", sheet.GetRow(12).GetCell(3).StringCellValue)
-            Assert.Equal("Osaka", sheet.GetRow(7).GetCell(12).StringCellValue)
-            Assert.Equal("6/1", sheet.GetRow(8).GetCell(10).StringCellValue)
-            Assert.Equal("ID-50C", sheet.GetRow(31).GetCell(3).StringCellValue)
-            Assert.Equal(CStr(extable3(1, 10)), sheet.GetRow(31).GetCell(11).StringCellValue)
-            Assert.Equal("Heating Energy", sheet.GetRow(75).GetCell(2).StringCellValue)
-            Assert.Equal(CDbl(extable5(11, 2)), sheet.GetRow(75).GetCell(5).NumericCellValue)
-            Dim pictures = CType(book.GetSheet("Graph").DrawingPatriarch, HSSFPatriarch).Children.OfType(Of HSSFPicture)()
-            Assert.Equal({"1,3", "13,3", "1,20", "1,37", "1,64"}, pictures.Select(Function(x) CType(x.Anchor, HSSFClientAnchor).Col1 & "," & CType(x.Anchor, HSSFClientAnchor).Row1).ToArray())
-        End Using
     End Sub
 
 End Class

@@ -2,8 +2,8 @@
 Public Class ComparisonTests
 
     ''' <summary>A project created in the history, opened from the list, calculated with one case of
-    ''' the indoor model and saved, as a user does it.</summary>
-    Private Shared Sub Calculate(ByVal f As Form1, ByVal name As String, ByVal indoor As String, ByVal initial As String)
+    ''' the indoor model and saved, as a user does it; its annual cost as the page shows it.</summary>
+    Private Shared Function Calculate(ByVal f As Form1, ByVal name As String, ByVal indoor As String, ByVal initial As String) As Double
         calculationmode = "model base"
         Call New projectinformation().pjxmlfileedit(name, 1)
         f.DataGridView1.Rows.Add(f.DataGridView1.RowCount + 1, name, "", "", "", "", "", "model base", "", "", "")
@@ -17,8 +17,9 @@ Public Class ComparisonTests
         p.Button5.PerformClick()
         p.Button1.PerformClick()
         p.Button2.PerformClick()
+        Calculate = Val(p.DataGridView3(11, 0).Value)
         p.Close()
-    End Sub
+    End Function
 
     Private Shared Sub Pick(ByVal c As Form3, ByVal name As String, ByVal listno As String)
         c.ComboBox1.SelectedItem = name
@@ -38,7 +39,7 @@ Public Class ComparisonTests
         electricfee = 30
         currency = "JPY"
         Using robot As New Robot
-            Calculate(f, "Alpha", "ID-25W", "100000")
+            Dim cost As Double = Calculate(f, "Alpha", "ID-25W", "100000")
             Calculate(f, "Beta", "ID-50C", "150000")
             Call New projectinformation().pjxmlfileedit("Gamma", 1)
             f.ToolStripButton27.PerformClick()
@@ -60,12 +61,13 @@ Public Class ComparisonTests
             Dim beta() As String = pj_monthlycost.Cast(Of String()).Single(Function(v) v(0) = "Beta")
             Dim yearly() As Double = Values(c.Chart1, "Alpha List No1Cost")
             Assert.Equal(alpha.Skip(2).Select(Function(v) CDbl(CSng(v))).ToArray(), yearly)
-            Assert.Equal(100000, yearly(0))
-            Assert.True(yearly(1) > yearly(0))
-            Assert.Equal(yearly(1) - yearly(0), yearly(12) - yearly(11), 0)
-            Assert.Equal(150000, Values(c.Chart1, "Beta List No1Cost")(0))
+            ' Thousands of the currency, as the axes say.
+            Assert.Equal(100, yearly(0))
+            Assert.Equal(cost / 1000, yearly(1) - yearly(0), 3)
+            Assert.Equal(yearly(1) - yearly(0), yearly(12) - yearly(11), 3)
+            Assert.Equal(150, Values(c.Chart1, "Beta List No1Cost")(0))
             Assert.Equal(beta.Skip(2).Select(Function(v) CDbl(CSng(v))).ToArray(), Values(c.Chart2, "Beta List No1Cost"))
-            Assert.Equal(12, Values(c.Chart2, "Alpha List No1Cost").Length)
+            Assert.Equal(cost / 1000, Values(c.Chart2, "Alpha List No1Cost").Sum(), 3)
 
             ' The report shows the charts of the last comparison.
             c.Chart1.Width = 640
