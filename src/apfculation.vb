@@ -885,7 +885,7 @@ Public Class apfculation
                                             End If
 
                                         End If
-                                        If breakbalance_h(1, 0) < -7 Then
+                                        If month_h(i, 0) < breakbalance_h(1, 0) Then
                                             If breakbalance_h(5, 0) <= breakbalance_h(1, 0) Then
                                                 If month_h(i, 0) >= breakbalance_h(5, 0) AndAlso month_h(i, 0) < breakbalance_h(1, 0) Then
                                                     If abilitytype_a = True Then
@@ -958,6 +958,7 @@ Public Class apfculation
                 totalCLoad = 0
                 totalHSTE = 0
                 totalHeater = 0
+                totalAircon = 0
                 totalHLoad = 0
                 equip_c_find(0, 0) = coolratedability
                 equip_c_find(0, 1) = coolratedpower
@@ -1257,6 +1258,7 @@ Public Class apfculation
                 breakbalance_c_find(1, 4) = breakbalance_c_find(1, 2) / breakbalance_c_find(1, 3)
                 breakbalance_c_find(2, 4) = breakbalance_c_find(2, 2) / breakbalance_c_find(2, 3)
                 breakbalance_c_find(3, 4) = breakbalance_c_find(3, 2) / breakbalance_c_find(3, 3)
+                breakbalance_c_find(5, 4) = breakbalance_c_find(5, 2) / breakbalance_c_find(5, 3)
 
                 For od = 0 To 11
                     For i = 0 To maxtemp_c - mintemp_c
@@ -1293,16 +1295,16 @@ Public Class apfculation
                             End If
 
                             If month_c(i, 0) - Tfca > 0 Then
-                                month_c(i, 10) = breakbalance_c_find(0, 4) + (breakbalance_c_find(1, 4) - breakbalance_c_find(0, 4)) * (month_c(i, 0) - Tfca) / (breakbalance_c_find(1, 0) - Tfca)
+                                month_c(i, 10) = breakbalance_c_find(5, 4) + (breakbalance_c_find(1, 4) - breakbalance_c_find(5, 4)) * (month_c(i, 0) - Tfca) / (breakbalance_c_find(1, 0) - Tfca)
                                 month_c(i, 11) = breakbalance_c_find(2, 4) + (breakbalance_c_find(3, 4) - breakbalance_c_find(2, 4)) * (month_c(i, 0) - breakbalance_c_find(1, 0)) / (breakbalance_c_find(3, 0) - breakbalance_c_find(1, 0))
                             Else
-                                month_c(i, 10) = breakbalance_c_find(0, 4)
+                                month_c(i, 10) = breakbalance_c_find(5, 4)
                                 month_c(i, 11) = breakbalance_c_find(2, 4) + (breakbalance_c_find(3, 4) - breakbalance_c_find(2, 4)) * (Tfca - breakbalance_c_find(1, 0)) / (breakbalance_c_find(3, 0) - breakbalance_c_find(1, 0))
 
                             End If
                             '对应该点的制冷性能数据
                             If month_c(i, 0) < Tfca Then
-                                month_c(i, 12) = month_c(i, 2) / breakbalance_c_find(0, 4) / month_c(i, 7)
+                                month_c(i, 12) = month_c(i, 2) / breakbalance_c_find(5, 4) / month_c(i, 7)
                             ElseIf month_c(i, 0) <= breakbalance_c_find(1, 0) AndAlso month_c(i, 0) >= Tfca Then
                                 month_c(i, 12) = month_c(i, 2) / month_c(i, 10) / month_c(i, 7)
                             ElseIf month_c(i, 0) > breakbalance_c_find(1, 0) AndAlso month_c(i, 0) <= breakbalance_c_find(3, 0) Then

@@ -12,18 +12,19 @@ Public Class exceltable
     Sub excel_table_graph(ByVal savesfile As String, ByVal row As Integer)
 
         ' The template chosen depends on calculationmode and overwrites the target file. A copy
-        ' error is only shown, and filling continues.
+        ' error is shown, and nothing is filled.
         Try
             If calculationmode = "parameter base" Then
                 'default excelFilename_Param 'template
-                System.IO.File.Copy(defaultexcelFilename_param, saveexcelFilename, True)
+                System.IO.File.Copy(defaultexcelFilename_param, savesfile, True)
             Else
                 'default excelFilename_Model 'template
-                System.IO.File.Copy(defaultexcelFilename_model, saveexcelFilename, True)
+                System.IO.File.Copy(defaultexcelFilename_model, savesfile, True)
             End If
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            Exit Sub
         End Try
 
         ' Open and SaveAs below both use savesfile.
@@ -352,12 +353,11 @@ Public Class exceltable
 
         oXls.DisplayAlerts = False
         ' Alerts are off so SaveAs replaces an existing file without a prompt. On failure the
-        ' method returns here, before Excel is closed.
+        ' message is shown and Excel is still closed below.
         Try
             oBook.SaveAs(saveexcelFilename)
         Catch
             MsgBox("Failed to Save ' " + saveexcelFilename + "',Please Retry!!")
-            Exit Sub
         End Try
 
         MRComObject(oChartObj, False)
@@ -385,10 +385,11 @@ Public Class exceltable
         'create excel file 
         Try
             'default excelFilename_pjcomparison 'selected files
-            System.IO.File.Copy(defaultexcelFilename_pjcomparison, saveexcelFilename, True)
+            System.IO.File.Copy(defaultexcelFilename_pjcomparison, savesfile, True)
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            Exit Sub
         End Try
 
         saveexcelFilename = savesfile
@@ -440,7 +441,6 @@ Public Class exceltable
             oBook.SaveAs(saveexcelFilename)
         Catch
             MsgBox("Failed to Save ' " + saveexcelFilename + "',Please Retry!!")
-            Exit Sub
         End Try
         MRComObject(oSheet1, False)
         MRComObject(oSheets, False)

@@ -32,14 +32,13 @@ Public Class modeldata
 
                 If reader.NodeType = Xml.XmlNodeType.Element AndAlso reader.LocalName = "Model" Then
 
-                    ' A missing attribute gives Nothing and an empty one gives "", and both skip
-                    ' the element along with its children.
+                    ' A missing attribute gives Nothing and an empty one gives "", and both leave
+                    ' the element out. Its children are no Model, so the loop reads on through them.
                     If Not (reader.GetAttribute("OutDoorName") Like Nothing) Then
 
                         strmodel = reader.GetAttribute("OutDoorName")
                         arrayList_outdoor.Add(strmodel.Trim)
 
-                    Else : reader.Skip()
                     End If
 
 
@@ -84,13 +83,12 @@ Ending:
             arrayList_indoor.Clear()
             While reader.Read
 
-                If reader.NodeType = Xml.XmlNodeType.Element AndAlso reader.LocalName = "Model" AndAlso reader.GetAttribute("OutDoorName").Trim = outdoormodel.Trim Then
+                If reader.NodeType = Xml.XmlNodeType.Element AndAlso reader.LocalName = "Model" AndAlso Trim(reader.GetAttribute("OutDoorName")) = outdoormodel.Trim Then
 
                     If Not (reader.GetAttribute("InDoorName") Like Nothing) Then
 
                         arrayList_indoor.Add(reader.GetAttribute("InDoorName").Trim)
 
-                    Else : reader.Skip()
                     End If
 
 
@@ -115,7 +113,7 @@ Ending:
     ''' <summary>
     ''' Loads the ratings of the first Model matching both names into the shared fields. Returns 0
     ''' only when all ten figures are nonzero, comptype is nonzero and multi is non-empty; otherwise
-    ''' it returns 1, including when no Model matches.
+    ''' it returns 1, including when no Model matches or the file cannot be read.
     ''' </summary>
     Public Function basemodelparameter(ByVal outdoormodel As String, ByVal indoormodel As String) As Integer
         ' Reset first so that a missing attribute, or no match at all, leaves zero and fails the
@@ -151,7 +149,7 @@ Ending:
             While R0.Read
 
                 If R0.NodeType = Xml.XmlNodeType.Element AndAlso R0.LocalName = "Model" Then
-                    If (R0.GetAttribute("OutDoorName").Trim = outdoormodel.Trim) AndAlso (R0.GetAttribute("InDoorName").Trim = indoormodel.Trim) Then
+                    If (Trim(R0.GetAttribute("OutDoorName")) = outdoormodel.Trim) AndAlso (Trim(R0.GetAttribute("InDoorName")) = indoormodel.Trim) Then
 
 
                         ' Reads the children of the matched Model, and the next Model start
@@ -163,10 +161,9 @@ Ending:
                                     Case "Type"
 
                                         If Not (R0.GetAttribute("Comp") Like Nothing) Then
-                                            ' CInt and CSng parse with the current culture; a
-                                            ' non-numeric value throws and nothing here catches
-                                            ' it.
-                                            comptype = CInt(R0.GetAttribute("Comp"))
+                                            ' Val reads a period as the decimal point in every
+                                            ' culture, and a non-numeric value as 0.
+                                            comptype = Val(R0.GetAttribute("Comp"))
                                         End If
                                         If Not (R0.GetAttribute("Multi") Like Nothing) Then
                                             multi = R0.GetAttribute("Multi").Trim
@@ -174,36 +171,36 @@ Ending:
                                         
                                     Case "Cool"
                                         If Not (R0.GetAttribute("NormalCapacity") Like Nothing) Then
-                                            coolratedability = CSng(R0.GetAttribute("NormalCapacity"))
+                                            coolratedability = Val(R0.GetAttribute("NormalCapacity"))
                                         End If
                                         If Not (R0.GetAttribute("NormalConsumption") Like Nothing) Then
-                                            coolratedpower = CSng(R0.GetAttribute("NormalConsumption"))
+                                            coolratedpower = Val(R0.GetAttribute("NormalConsumption"))
 
                                         End If
                                         If Not (R0.GetAttribute("InterlevelCapacity") Like Nothing) Then
-                                            coolhalfability = CSng(R0.GetAttribute("InterlevelCapacity"))
+                                            coolhalfability = Val(R0.GetAttribute("InterlevelCapacity"))
                                         End If
                                         If Not (R0.GetAttribute("InterlevelConsumption") Like Nothing) Then
-                                            coolhalfpower = CSng(R0.GetAttribute("InterlevelConsumption"))
+                                            coolhalfpower = Val(R0.GetAttribute("InterlevelConsumption"))
                                         End If
                                     Case "Heat"
                                         If Not (R0.GetAttribute("NormalCapacity") Like Nothing) Then
-                                            heatratedability = CSng(R0.GetAttribute("NormalCapacity"))
+                                            heatratedability = Val(R0.GetAttribute("NormalCapacity"))
                                         End If
                                         If Not (R0.GetAttribute("NormalConsumption") Like Nothing) Then
-                                            heatratedpower = CSng(R0.GetAttribute("NormalConsumption"))
+                                            heatratedpower = Val(R0.GetAttribute("NormalConsumption"))
                                         End If
                                         If Not (R0.GetAttribute("InterlevelCapacity") Like Nothing) Then
-                                            heathalfability = CSng(R0.GetAttribute("InterlevelCapacity"))
+                                            heathalfability = Val(R0.GetAttribute("InterlevelCapacity"))
                                         End If
                                         If Not (R0.GetAttribute("InterlevelConsumption") Like Nothing) Then
-                                            heathalfpower = CSng(R0.GetAttribute("InterlevelConsumption"))
+                                            heathalfpower = Val(R0.GetAttribute("InterlevelConsumption"))
                                         End If
                                         If Not (R0.GetAttribute("LowerCapacity") Like Nothing) Then '-20110614 for hHX/HX before comment
-                                            heatlowratedability = CSng(R0.GetAttribute("LowerCapacity"))
+                                            heatlowratedability = Val(R0.GetAttribute("LowerCapacity"))
                                         End If
                                         If Not (R0.GetAttribute("LowerConsumption") Like Nothing) Then
-                                            heatlowratedpower = CSng(R0.GetAttribute("LowerConsumption"))
+                                            heatlowratedpower = Val(R0.GetAttribute("LowerConsumption"))
                                         End If
 
 
@@ -224,7 +221,6 @@ Ending:
                             End If
                         End While
 
-                    Else : R0.Skip()
                     End If
 
 
@@ -244,6 +240,7 @@ Ending:
         Else : GoTo Ending
         End If
 Ending:
+        Return 1
     End Function
 
 End Class

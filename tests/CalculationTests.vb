@@ -235,6 +235,85 @@ Public Class CalculationTests
         f.Hide()
     End Sub
 
+    <Fact>
+    Public Sub ModelFile_CompactWithUnnamedModelsAndDecimalRatings_UnderACommaCulture_AndMissingAtCalculate()
+        Dim f As Form1 = Start()
+        File.WriteAllText(basemodel_xmlfile, "<ArrayOfModel><Model InDoorName=""ID-X""><Type Comp=""1"" Multi=""A"" /></Model>" &
+                          "<Model OutDoorName=""OD-50M""><Type Comp=""1"" Multi=""A"" /></Model>" &
+                          "<Model OutDoorName=""OD-50M"" InDoorName=""ID-25W""><Type Comp=""1"" Multi=""A"" /><Cool NormalCapacity=""5000.5"" NormalConsumption=""1550"" InterlevelCapacity=""2500"" InterlevelConsumption=""560"" />" &
+                          "<Heat NormalCapacity=""6000"" NormalConsumption=""1650"" InterlevelCapacity=""3000"" InterlevelConsumption=""620"" LowerCapacity=""4600"" LowerConsumption=""1700"" /></Model></ArrayOfModel>")
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Using robot As New Robot
+                f.ToolStripButton25.PerformClick()
+                Dim p As Form2 = Page()
+                Assert.Equal({"OD-50M"}, p.ComboBox5.Items.Cast(Of String).ToArray())
+                Assert.Equal({"ID-25W"}, p.ComboBox6.Items.Cast(Of String).ToArray())
+                AddModelCase(p, "ID-25W")
+                p.Button1.PerformClick()
+                Assert.Empty(robot.Messages)
+                Assert.Equal(5000.5F, coolratedability)
+
+                ' The model file gone by the time Calculate reads it.
+                File.Delete(basemodel_xmlfile)
+                p.Button1.PerformClick()
+                Assert.Equal({"Xml File Read Error!", "The Model Data of Case 1 Is Not Complete! Please Check " & basemodel_xmlfile & "!!"}, robot.Messages)
+                p.Close()
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        f.Hide()
+    End Sub
+
+    ''' <summary>One bin of one hour at temperature t, in the bands that apfculation walks.</summary>
+    Private Shared Sub OneBin(ByVal cooling As Boolean, ByVal t As Integer)
+        mintemp_c = If(cooling, t, 24)
+        maxtemp_c = mintemp_c
+        mintemp_h = If(cooling, 16, t)
+        maxtemp_h = mintemp_h
+        ReDim temparray_cmonth(11, 0)
+        ReDim temparray_hmonth(11, 0)
+        If cooling Then temparray_cmonth(0, 0) = 1 Else temparray_hmonth(0, 0) = 1
+    End Sub
+
+    <Fact>
+    Public Sub Types3And4_HeatTheColdBinsBetweenTheBalancePoints_AndCoolFromTheCapacityFlatRatio()
+        Dim ap As New apfculation
+        multitype = False
+        coolratedability = 5000
+        coolratedpower = 1500
+        coolhalfability = 2500
+        coolhalfpower = 500
+        heatratedability = 15000
+        heatratedpower = 4000
+        heathalfability = 6000
+        heathalfpower = 1200
+        heatlowratedability = 10000
+        heatlowratedpower = 3500
+        Tac = 24
+        Tah = 16
+        Blr = 1
+        heatload = 5000
+        ' The half-capacity balance point lies near 0 °C and the rated one near -10.5 °C: at -8 °C
+        ' the load of 7500 W is divided by the ratio on the rated line there.
+        OneBin(False, -8)
+        Assert.Equal(0, ap.jra4048(3))
+        Assert.Equal(7500, totalHLoad)
+        Assert.Equal(7500 / (9600 / 3280 + (13065 / 3744 - 9600 / 3280) * -1 / 9), totalHSTE, 1)
+
+        ' EvercoolRoom: load flat below 18 °C, capacity flat below 22 °C. At 27 °C, below the
+        ' half-capacity balance point, the ratio runs from its value at 22 °C on the half line.
+        Tfl = 18
+        Tfca = 22
+        Rtio = 40
+        heatload = 3000
+        OneBin(True, 27)
+        Assert.Equal(0, ap.jra4048_cool(3))
+        Assert.Equal(362.1, totalCSTE, 1)
+    End Sub
+
     ''' <summary>Hours that Calculate counts in the cooling bands, from -40 °C here, for the cooling
     ''' periods and a schedule of the given weekdays (Monday 0) and hours (0 to 23).</summary>
     Private Shared Function Counted(ByVal p As Form2, ByVal periods() As String, ByVal days() As Integer, ByVal hours() As Integer) As Integer
@@ -322,8 +401,14 @@ Public Class CalculationTests
             a.Button1.PerformClick()
             robot.ChooseFile(a.SaveFileDialog1, alpha)
             a.Button3.PerformClick()
-            a.Close()
             Assert.Equal(header, Cells(alpha, headerrows, 3))
+
+            ' With the template gone nothing is written.
+            File.Delete(defaultexcelFilename_model)
+            robot.ChooseFile(a.SaveFileDialog1, Path.Combine(currentdir, "none.xls"))
+            a.Button3.PerformClick()
+            Assert.False(File.Exists(Path.Combine(currentdir, "none.xls")))
+            a.Close()
         End Using
         f.Hide()
     End Sub
