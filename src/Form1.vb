@@ -131,7 +131,7 @@ Public Class Form1
             If agreementflag Then
                 If (agreementdisplayflag) Then
                     If My.Computer.FileSystem.FileExists(agreementFile) = False Then
-                        File.Create(agreementFile)
+                        File.Create(agreementFile).Close()
                     End If
                 Else
                     If My.Computer.FileSystem.FileExists(agreementFile) = True Then
@@ -150,6 +150,7 @@ Public Class Form1
                 Me.Close()
                 Me.Dispose()
                 Application.Exit()
+                Exit Sub
             End If
 
         End If
@@ -363,8 +364,10 @@ Public Class Form1
         End If
 
         If pjinformation2.pjxmlfilereadonenode(DataGridView1.Item(1, selectedrow).Value) = 0 Then
-            ' Set before Form7 is shown, so Form7 opens in edit mode for the loaded node.
+            ' Set before Form7 is shown, so Form7 opens in edit mode for the loaded node. The row
+            ' is kept, as a click on another row while Form7 is open changes selectedrow.
             editpjflag = True
+            Dim editedrow As Integer = selectedrow
             Dim pjinsertionheader As New Form7
 
             pjinsertionheader.Show()
@@ -380,7 +383,7 @@ Public Class Form1
                         For i = 0 To 9
                             ' Overwrites the selected row in place. The No. column keeps its
                             ' value.
-                            DataGridView1.Item(i + 1, selectedrow).Value = str2(i)
+                            DataGridView1.Item(i + 1, editedrow).Value = str2(i)
                         Next
                         pjname = str2(0)
                     Next

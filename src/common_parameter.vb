@@ -317,5 +317,14 @@ Public Module common_parameter
         End If
 
     End Function
+    ''' <summary>
+    ''' A name as an XPath string literal: in the quotes that it does not hold, or joined with
+    ''' concat() when it holds both, so that a name with an apostrophe selects its own node.
+    ''' </summary>
+    Public Function xpathliteral(ByVal value As String) As String
+        If InStr(value, "'") = 0 Then Return "'" & value & "'"
+        If InStr(value, Chr(34)) = 0 Then Return Chr(34) & value & Chr(34)
+        Return "concat('" & Replace(value, "'", "', " & Chr(34) & "'" & Chr(34) & ", '") & "')"
+    End Function
 
 End Module

@@ -82,11 +82,6 @@ Public Class projectinformation
         Dim datane As IXMLDOMElement
         Dim attr_xmldoc As IXMLDOMAttribute
 
-        ' ArrayList is a reference type, so this does not copy: arrayList_pjlist and the caller's
-        ' list become the same object. A later pjxmlfileread therefore clears the caller's list
-        ' too.
-        arrayList_pjlist = list
-
         xmldoc.async = False
         xmldoc.resolveExternals = False
 
@@ -104,47 +99,47 @@ Public Class projectinformation
         ' list needs at least 11 items, indexes 0 to 10. Only those are written, so a 17-item list
         ' from pjbasicparameterread can be passed back as it is.
         attr_xmldoc = xmldoc.createAttribute("w0")
-        attr_xmldoc.value = arrayList_pjlist(0)
+        attr_xmldoc.value = list(0)
         datane.setAttributeNode(attr_xmldoc)
 
         attr_xmldoc = xmldoc.createAttribute("w1")
-        attr_xmldoc.value = arrayList_pjlist(1)
+        attr_xmldoc.value = list(1)
         datane.setAttributeNode(attr_xmldoc)
 
         attr_xmldoc = xmldoc.createAttribute("w2")
-        attr_xmldoc.value = arrayList_pjlist(2)
+        attr_xmldoc.value = list(2)
         datane.setAttributeNode(attr_xmldoc)
 
         attr_xmldoc = xmldoc.createAttribute("w3")
-        attr_xmldoc.value = arrayList_pjlist(3)
+        attr_xmldoc.value = list(3)
         datane.setAttributeNode(attr_xmldoc)
 
         attr_xmldoc = xmldoc.createAttribute("w4")
-        attr_xmldoc.value = arrayList_pjlist(4)
+        attr_xmldoc.value = list(4)
         datane.setAttributeNode(attr_xmldoc)
 
         attr_xmldoc = xmldoc.createAttribute("w5")
-        attr_xmldoc.value = arrayList_pjlist(5)
+        attr_xmldoc.value = list(5)
         datane.setAttributeNode(attr_xmldoc)
 
         attr_xmldoc = xmldoc.createAttribute("w6")
-        attr_xmldoc.value = arrayList_pjlist(6)
+        attr_xmldoc.value = list(6)
         datane.setAttributeNode(attr_xmldoc)
 
         attr_xmldoc = xmldoc.createAttribute("w7")
-        attr_xmldoc.value = arrayList_pjlist(7)
+        attr_xmldoc.value = list(7)
         datane.setAttributeNode(attr_xmldoc)
 
         attr_xmldoc = xmldoc.createAttribute("w8")
-        attr_xmldoc.value = arrayList_pjlist(8)
+        attr_xmldoc.value = list(8)
         datane.setAttributeNode(attr_xmldoc)
 
         attr_xmldoc = xmldoc.createAttribute("w9")
-        attr_xmldoc.value = arrayList_pjlist(9)
+        attr_xmldoc.value = list(9)
         datane.setAttributeNode(attr_xmldoc)
 
         attr_xmldoc = xmldoc.createAttribute("w10")
-        attr_xmldoc.value = arrayList_pjlist(10)
+        attr_xmldoc.value = list(10)
         datane.setAttributeNode(attr_xmldoc)
 
         '2019 1 28 add
@@ -203,9 +198,7 @@ Public Class projectinformation
             Return -1
         End Try
 
-        ' It clears whatever object arrayList_pjlist refers to, which after pjbasicparameterwrite
-        ' is the list passed to that method. It runs only after the file opened, so on a read
-        ' error the earlier rows stay.
+        ' It runs only after the file opened, so on a read error the earlier rows stay.
         arrayList_pjlist.Clear()
 
         Do
@@ -473,7 +466,7 @@ Public Class projectinformation
             ' The check above requires a single match. removeChild on documentElement only accepts
             ' a Project that is a direct child of the root element, although the // path also
             ' finds deeper ones.
-            Dim sourcenodes As IXMLDOMNodeList = xmldoc.selectNodes("//Project[@Name='" & pjname & "']")
+            Dim sourcenodes As IXMLDOMNodeList = xmldoc.selectNodes("//Project[@Name=" & xpathliteral(pjname) & "]")
 
             For Each sourcenode In sourcenodes
 
@@ -558,7 +551,7 @@ Public Class projectinformation
         ElseIf action = 2 Then
 
             ' The name check above has already required this name to occur once.
-            datanode = xmldoc.selectSingleNode("//Project[@Name='" & pjname & "']")
+            datanode = xmldoc.selectSingleNode("//Project[@Name=" & xpathliteral(pjname) & "]")
 
 
             Dim doc_test2 As IXMLDOMElement
@@ -941,7 +934,7 @@ Public Class projectinformation
 
             ' Same rule as in pjxmlfileedit: a single match that is a direct child of the root
             ' element.
-            Dim sourcenodes As IXMLDOMNodeList = xmldoc.selectNodes("//Project[@Name='" & name & "']")
+            Dim sourcenodes As IXMLDOMNodeList = xmldoc.selectNodes("//Project[@Name=" & xpathliteral(name) & "]")
 
             For Each sourcenode In sourcenodes
 
@@ -1350,7 +1343,7 @@ Public Class projectinformation
             ' exactly these children in this order, with no text or comment nodes between them.
             ' Otherwise a step replaces the wrong node. The name check above has already required
             ' a single match.
-            datanode = xmldoc.selectSingleNode("//Project[@Name='" & name & "']")
+            datanode = xmldoc.selectSingleNode("//Project[@Name=" & xpathliteral(name) & "]")
 
 
             Dim doc_test3 As IXMLDOMElement

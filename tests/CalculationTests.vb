@@ -156,13 +156,13 @@ Public Class CalculationTests
         Dim f As Form1 = Start()
         Using robot As New Robot
             calculationmode = "parameter base"
-            Assert.Equal(1, New projectinformation().pjxmlfileedit("Alpha", 1))
+            Assert.Equal(1, New projectinformation().pjxmlfileedit("Alpha's", 1))
             Call New projectinformation().pjxmlfileread()
-            f.DataGridView1.Rows.Add(1, "Alpha", "", "", "", "", "", "parameter base", "", "", "")
+            f.DataGridView1.Rows.Add(1, "Alpha's", "", "", "", "", "", "parameter base", "", "", "")
             selectedrow = 0
             f.ToolStripButton19.PerformClick()
             Dim p As Form2 = Page()
-            Assert.Equal("Calculation Page: Alpha [parameter base]", p.Text)
+            Assert.Equal("Calculation Page: Alpha's [parameter base]", p.Text)
             p.ComboBox2.SelectedItem = "Sapporo"
             p.ComboBox3.SelectedItem = "EvercoolRoom"
             p.TextBox3.Text = "18"

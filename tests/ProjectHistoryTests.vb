@@ -62,7 +62,7 @@ Public Class ProjectHistoryTests
         Workspace.Open()
         Using robot As New Robot
             Dim f As Form1 = StartForm1()
-            Create(f, robot, "Alpha")
+            Create(f, robot, "Alpha's")
             Create(f, robot, "Beta")
 
             selectedrow = 0
@@ -70,12 +70,14 @@ Public Class ProjectHistoryTests
                                    Assert.True(d.TextBox1.ReadOnly)
                                    Assert.Equal("ACME", d.TextBox4.Text)
                                    d.TextBox4.Text = "Beta Ltd"
+                                   ' Beta's row clicked while Form7 is open.
+                                   selectedrow = 1
                                    d.OK_Button.PerformClick()
                                End Sub)
             f.ToolStripButton18.PerformClick()
             Assert.Equal("Beta Ltd", f.DataGridView1.Item(4, 0).Value)
             Assert.Equal("ACME", f.DataGridView1.Item(4, 1).Value)
-            Call New projectinformation().pjxmlfilereadonenode("Alpha")
+            Call New projectinformation().pjxmlfilereadonenode("Alpha's")
             Assert.Equal("Beta Ltd", arrayList_pjlist_onenode(0)(3))
             Assert.Equal("note", arrayList_pjlist_onenode(0)(9))
             f.Hide()
@@ -85,10 +87,10 @@ Public Class ProjectHistoryTests
     <Fact>
     Public Sub Delete_AfterConfirmation_RemovesTheProjectFromBothFiles()
         Workspace.Open()
-        File.WriteAllText(projectdataFilename, "<ArrayOfProject><Project Name=""Alpha""><Basic /></Project><Project Name=""Beta""><Basic /></Project></ArrayOfProject>")
+        File.WriteAllText(projectdataFilename, "<ArrayOfProject><Project Name=""Alpha's""><Basic /></Project><Project Name=""Beta""><Basic /></Project></ArrayOfProject>")
         Using robot As New Robot
             Dim f As Form1 = StartForm1()
-            Create(f, robot, "Alpha")
+            Create(f, robot, "Alpha's")
             Create(f, robot, "Beta")
 
             f.DataGridView1.CurrentCell = f.DataGridView1.Item(1, 0)
@@ -97,8 +99,8 @@ Public Class ProjectHistoryTests
             Assert.Equal(1, f.DataGridView1.RowCount)
             Assert.Equal({"Beta", "1"}, {CStr(f.DataGridView1.Item(1, 0).Value), CStr(f.DataGridView1.Item(0, 0).Value)})
             Dim n As New projectinformation
-            Assert.Equal(-1, n.pjxmlfilereadonenode("Alpha"))
-            Assert.Equal(-1, n.pjxmlsetdataread(projectdataFilename, "Alpha", True))
+            Assert.Equal(-1, n.pjxmlfilereadonenode("Alpha's"))
+            Assert.Equal(-1, n.pjxmlsetdataread(projectdataFilename, "Alpha's", True))
             Assert.Equal(0, n.pjxmlsetdataread(projectdataFilename, "Beta", True))
             f.Hide()
         End Using
