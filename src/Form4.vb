@@ -70,7 +70,8 @@ Public Class Form4
         ctry.exportdata_byexl(pattern, selectedcountry, selectedcity)
         Me.Cursor = Cursors.Default
 
-        ' The export sets executecount to -1 when it could not open the workbook.
+        ' The export sets executecount to -1 when it could not open the workbook or the data file,
+        ' or save the workbook.
         If executecount <> -1 Then
             previous_exported_xsl_file = exported_xsl_file
             Offeradd()

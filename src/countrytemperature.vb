@@ -478,6 +478,8 @@ Public Class countrytemperature
                 sameexlfileflag = False
                 executecount = -1
                 MsgBox("Failed to Open ' " & filename & "',Please Retry!!")
+                xlApp.Quit()
+                MRComObject(xlApp, False)
                 Exit Sub
             End Try
         Else
@@ -592,6 +594,8 @@ Public Class countrytemperature
                     ' Excel windows opened separately.
                     xlBook.Close(True, filename)
                 Catch
+                    executecount = -1
+                    MsgBox("Failed to Save ' " & filename & "',Please Retry!!")
                     Dim ps() As Process = System.Diagnostics.Process.GetProcessesByName("excel")
 
                     For Each p As Process In ps
@@ -612,6 +616,9 @@ Public Class countrytemperature
                     xmlr = XmlReader.Create(capitalofcountrytemp_xmlfile & Left(country.Trim, 1) & ".xml")
                 Catch ex As Exception
                     MsgBox("Xml Base Data File Read Error! Pls Check  \config folder! ")
+                    executecount = -1
+                    xlApp.Quit()
+                    MRComObject(xlApp, False)
                     Exit Sub
                 End Try
 
@@ -713,6 +720,8 @@ Closefile1:
                 Try
                     xlBook.Close(True, filename)
                 Catch
+                    executecount = -1
+                    MsgBox("Failed to Save ' " & filename & "',Please Retry!!")
                 End Try
 
                 MRComObject(xlSheet, False)
@@ -734,7 +743,15 @@ Closefile1:
                 End If
 
             Case 2
-                xmlr = XmlReader.Create(capitalofcountrytemp_xmlfile & Left(country.Trim, 1) & ".xml")
+                Try
+                    xmlr = XmlReader.Create(capitalofcountrytemp_xmlfile & Left(country.Trim, 1) & ".xml")
+                Catch ex As Exception
+                    MsgBox("Xml Base Data File Read Error! Pls Check  \config folder! ")
+                    executecount = -1
+                    xlApp.Quit()
+                    MRComObject(xlApp, False)
+                    Exit Sub
+                End Try
 
                 xw0 = 0
                 xpreviouscitysheet = ""
@@ -819,6 +836,8 @@ Closefile2:
                 Try
                     xlBook.Close(True, filename)
                 Catch
+                    executecount = -1
+                    MsgBox("Failed to Save ' " & filename & "',Please Retry!!")
                     Dim ps() As Process = System.Diagnostics.Process.GetProcessesByName("excel")
 
                     For Each p As Process In ps
@@ -849,6 +868,9 @@ Closefile2:
                     xmlr = XmlReader.Create(capitalofcountrytemp_xmlfile & Left(country.Trim, 1) & ".xml")
                 Catch ex As Exception
                     MsgBox("Xml Base Data File Read Error! Pls Check  \config folder! ")
+                    executecount = -1
+                    xlApp.Quit()
+                    MRComObject(xlApp, False)
                     Exit Sub
                 End Try
 
@@ -933,6 +955,8 @@ Closefile3:
                 Try
                     xlBook.Close(True, filename)
                 Catch ex As Exception
+                    executecount = -1
+                    MsgBox("Failed to Save ' " & filename & "',Please Retry!!")
                     Dim ps() As Process = System.Diagnostics.Process.GetProcessesByName("excel")
 
                     For Each p As Process In ps
@@ -1336,7 +1360,7 @@ Closefile3:
 
             ' Cities sit in Country/Area/Area[@Name], with the Record wrapper and its rows
             ' beneath; the cases below write this same layout.
-            For Each childcityfilter In doc.selectNodes("//Country[@Name='" & country & "']/Area/Area/@Name")
+            For Each childcityfilter In doc.selectNodes("//Country[@Name=" & xpathliteral(country) & "]/Area/Area/@Name")
                 Application.DoEvents()
                 xcityrecord = xcityrecord + 1
                 If childcityfilter.nodeValue = city Then
@@ -1358,7 +1382,7 @@ Closefile3:
         ' With a listed country and an empty city name, this removes the whole Country element
         ' from the root.
         If removefalg = True AndAlso xcountryexist = True AndAlso xcountryline = False Then
-            For Each xChildCountryNodes_1 In doc.selectNodes("//Country[@Name='" & country & "']")
+            For Each xChildCountryNodes_1 In doc.selectNodes("//Country[@Name=" & xpathliteral(country) & "]")
                 doc.documentElement.removeChild(xChildCountryNodes_1)
                 Application.DoEvents()
             Next
@@ -1367,7 +1391,7 @@ Closefile3:
         End If
 
         If removefalg = True AndAlso xcountryexist = True AndAlso xcountryline = True Then
-            xChildAreaNodes_1 = doc.selectNodes("//Country[@Name='" & country & "']/Area/Area[@Name='" & city & "']")
+            xChildAreaNodes_1 = doc.selectNodes("//Country[@Name=" & xpathliteral(country) & "]/Area/Area[@Name=" & xpathliteral(city) & "]")
             ' The path back through the first child lands on the matched Area itself. It is
             ' removed from its wrapping Area, which stays in place.
             xNode = xChildAreaNodes_1.item(0).childNodes.item(0).parentNode
@@ -1463,7 +1487,7 @@ Closefile3:
 
             Case 1
 
-                xcitychild9 = doc.selectSingleNode("//Country[@Name='" & country & "']")
+                xcitychild9 = doc.selectSingleNode("//Country[@Name=" & xpathliteral(country) & "]")
 
                 Element8 = doc.createElement("Area")
                 textval_1 = doc.createTextNode(Chr(13) & "            ")
@@ -1513,7 +1537,7 @@ Closefile3:
 
             Case 2
 
-                xcitychild1 = doc.selectSingleNode("//Country[@Name='" & country & "']/Area/Area[@Name='" & city & "']")
+                xcitychild1 = doc.selectSingleNode("//Country[@Name=" & xpathliteral(country) & "]/Area/Area[@Name=" & xpathliteral(city) & "]")
 
                 xcitychild10 = doc.createElement("Record")
 

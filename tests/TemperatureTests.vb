@@ -125,6 +125,19 @@ Public Class TemperatureTests
             Assert.Equal("Osaka:48,Sapporo:48", sheets(1, "Osaka", False))
             Assert.Equal("Osaka:48,Sapporo:48", sheets(2, "Osaka", False))
             Assert.Equal("Osaka:48,Sapporo:48,Osaka1:48", sheets(3, "Osaka", True))
+
+            ' A workbook that cannot be saved, or a data file gone, is told and not taken as done.
+            f.ComboBox1.SelectedIndex = 1
+            f.CheckBox1.Checked = False
+            robot.ChooseFile(f.SaveFileDialog1, "/proc/dorvito.xls")
+            f.Button1.PerformClick()
+            Assert.Equal("Failed to Save ' /proc/dorvito.xls',Please Retry!!", robot.Messages.Last())
+            File.Delete(capitalofcountrytemp_xmlfile & "J.xml")
+            f.ComboBox1.SelectedIndex = 2
+            robot.ChooseFile(f.SaveFileDialog1, Path.Combine(currentdir, "gone.xls"))
+            f.Button1.PerformClick()
+            Assert.Equal("Xml Base Data File Read Error! Pls Check  \config folder! ", robot.Messages.Last())
+            Assert.Equal(Path.Combine(currentdir, "p2.xls"), previous_exported_xsl_file)
             f.Close()
             main.Hide()
         End Using
@@ -134,28 +147,28 @@ Public Class TemperatureTests
     Public Sub Xmlimport_ReplacesRecords_RemovesAreasAndCountries_AndRefusesUnknownOnes()
         Workspace.Open()
         Dim ctry As New countrytemperature
-        Dim file As String = capitalofcountrytemp_xmlfile & "J.xml"
+        Dim file As String = capitalofcountrytemp_xmlfile & "C.xml"
         ctry.xcelsheetred(MakeWorkbook({"Osaka", "Sapporo"}), "Osaka")
         arrayList_country.Clear()
-        Assert.Equal(1, ctry.xmlimport("Japan", "Osaka", False, file))
-        arrayList_country.Add("Japan")
-        Assert.Equal(2, ctry.xmlimport("Japan", "Sapporo", False, file))
+        Assert.Equal(1, ctry.xmlimport("Cote d'Ivoire", "M'Bahiakro", False, file))
+        arrayList_country.Add("Cote d'Ivoire")
+        Assert.Equal(2, ctry.xmlimport("Cote d'Ivoire", "Sapporo", False, file))
 
         ctry.xcelsheetred(Path.Combine(currentdir, "areas.xls"), "Sapporo")
-        Assert.Equal(3, ctry.xmlimport("Japan", "Osaka", False, file))
-        ctry.city_pickup("Japan")
-        Assert.Equal({"Osaka", "Sapporo"}, arrayList_city.Cast(Of String).ToArray())
-        ctry.alltem_analysis("Japan", "Osaka", -30, 50)
+        Assert.Equal(3, ctry.xmlimport("Cote d'Ivoire", "M'Bahiakro", False, file))
+        ctry.city_pickup("Cote d'Ivoire")
+        Assert.Equal({"M'Bahiakro", "Sapporo"}, arrayList_city.Cast(Of String).ToArray())
+        ctry.alltem_analysis("Cote d'Ivoire", "M'Bahiakro", -30, 50)
         Assert.Equal(48, temparray_ch.Sum())
         Assert.Equal(0, temparray_ch.Take(25 - -30).Sum())
 
-        Assert.Equal(51, ctry.xmlimport("Japan", "Kyoto", True, file))
-        Assert.Equal(5, ctry.xmlimport("Japan", "Osaka", True, file))
-        ctry.city_pickup("Japan")
+        Assert.Equal(51, ctry.xmlimport("Cote d'Ivoire", "Kyoto", True, file))
+        Assert.Equal(5, ctry.xmlimport("Cote d'Ivoire", "M'Bahiakro", True, file))
+        ctry.city_pickup("Cote d'Ivoire")
         Assert.Equal({"Sapporo"}, arrayList_city.Cast(Of String).ToArray())
-        Assert.Equal(41, ctry.xmlimport("Jamaica", "", True, file))
-        Assert.Equal(4, ctry.xmlimport("Japan", "", True, file))
-        Assert.DoesNotContain("Japan", IO.File.ReadAllText(file))
+        Assert.Equal(41, ctry.xmlimport("Chad", "", True, file))
+        Assert.Equal(4, ctry.xmlimport("Cote d'Ivoire", "", True, file))
+        Assert.DoesNotContain("Ivoire", IO.File.ReadAllText(file))
     End Sub
 
     <Fact>
