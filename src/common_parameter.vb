@@ -7,8 +7,8 @@ Imports System.IO
 ''' </summary>
 Public Module common_parameter
     ''' <summary>
-    ''' Windows locale codes for the decimal and thousands separators. The two functions below pass
-    ''' the same values, 14 and 15, as literals.
+    ''' Windows locale codes for the decimal and thousands separators, passed by the two functions
+    ''' below.
     ''' </summary>
     Private Const LOCALE_SDECIMAL As Long = 14
     Private Const LOCALE_STHOUSAND As Long = 15
@@ -277,7 +277,7 @@ Public Module common_parameter
 
 
         strLang = GetUserDefaultLCID()
-        syubetsu = 14 '小数点記号を指定
+        syubetsu = LOCALE_SDECIMAL '小数点記号を指定
 
         vBufString = GetLocaleInfo(strLang, syubetsu, lpBufAddress, LpBufCount)
 
@@ -305,7 +305,7 @@ Public Module common_parameter
 
 
         strLang = GetUserDefaultLCID()
-        syubetsu = 15 '数字の桁区切り記号を指定
+        syubetsu = LOCALE_STHOUSAND '数字の桁区切り記号を指定
 
         vBufString = GetLocaleInfo(strLang, syubetsu, lpBufAddress, LpBufCount)
 
