@@ -7,8 +7,6 @@ Public Class Form1
     '----------------------------------------------------------------------------
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim countrytemp As New countrytemperature
-
         form5openflag = False
         agreementflag = False
         agreementdisplayflag = False

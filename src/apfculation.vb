@@ -944,7 +944,7 @@ Public Class apfculation
     Public Function jra4048_cool(ByVal comp_type As Integer) As Integer
 
         ReDim monthdata(11, 6)
-        Dim i, k, n, od, nn, intype As Integer
+        Dim i, k, od, intype As Integer
         Dim month_c(maxtemp_c - mintemp_c, 7) As Single
         Dim equip_c_find(1, 1) As Single
         Dim breakbalance_c_find(1, 3) As Single

@@ -244,10 +244,9 @@ Public Module common_parameter
 
                 Else
 
-                    Dim rf As Integer
-                    ' The return value is the count still held on the wrapper; the object stays
-                    ' alive while it is above zero.
-                    rf = System.Runtime.InteropServices.Marshal.ReleaseComObject(objCom)
+                    ' Drops one reference; the object stays alive while the wrapper's count is
+                    ' above zero.
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(objCom)
 
                 End If
             End If

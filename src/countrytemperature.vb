@@ -31,16 +31,10 @@ Public Class countrytemperature
         Dim xtemparray(maxtemp - mintemp) As Integer
         ' The row is Month - 1 (0 to 11) and the column is the same band index as in xtemparray.
         Dim xtemparraymn(11, maxtemp - mintemp) As Integer
-        Dim xw2 As Integer
-        Dim xw11 As Integer
-        Dim xw0 As Integer
         ' Rows are Hour - 1 (0 to 23) and columns are weekdays, Monday 0 to Sunday 6. Clone gives
         ' this run its own copy of the shared cooling or heating table.
         Dim xschedule(23, 6) As Boolean
 
-        xw11 = 0
-        xw2 = 0
-        xw0 = 0
         xw1 = 0
         xmlr = Nothing
 
@@ -98,8 +92,6 @@ Public Class countrytemperature
                                                             ' from the 15th and May up to the 10th.
                                                             If ((CInt(Val(xmlr.GetAttribute("Month"))) > startmonth Or (CInt(Val(xmlr.GetAttribute("Month"))) = startmonth AndAlso CInt(Val(xmlr.GetAttribute("Day"))) >= startday)) AndAlso (CInt(Val(xmlr.GetAttribute("Month"))) < endmonth Or (CInt(Val(xmlr.GetAttribute("Month"))) = endmonth AndAlso CInt(Val(xmlr.GetAttribute("Day"))) <= endday))) Or ((CInt(Val(xmlr.GetAttribute("Month"))) > startmonth1 Or (CInt(Val(xmlr.GetAttribute("Month"))) = startmonth1 AndAlso CInt(Val(xmlr.GetAttribute("Day"))) >= startday1)) AndAlso (CInt(Val(xmlr.GetAttribute("Month"))) < endmonth1 Or (CInt(Val(xmlr.GetAttribute("Month"))) = endmonth1 AndAlso CInt(Val(xmlr.GetAttribute("Day"))) <= endday1))) Then
 
-                                                                xw0 = xw0 + 1
-                                                                xw2 = xw0 / 24
                                                                 ' Remainders 0 to 6 select the Monday to Sunday
                                                                 ' flags and the matching schedule column 0 to 6.
                                                                 Select Case xw Mod 7
@@ -107,7 +99,6 @@ Public Class countrytemperature
                                                                         ' Hour must be 1 to 24. A missing or 0 Hour gives
                                                                         ' row -1 and throws.
                                                                         If mon = 1 AndAlso xschedule(CInt(Val(xmlr.GetAttribute("Hour"))) - 1, 0) Then
-                                                                            xw11 = xw11 + 1
                                                                             ' A missing DBT reads as 0 through Val and counts in
                                                                             ' the 0 band when that band is in range.
                                                                             xtemp = myRound(Val(xmlr.GetAttribute("DBT")))
@@ -135,7 +126,6 @@ Public Class countrytemperature
                                                                         End If
                                                                     Case 2
                                                                         If wen = 1 AndAlso xschedule(CInt(Val(xmlr.GetAttribute("Hour"))) - 1, 2) Then
-                                                                            xw11 = xw11 + 1
                                                                             xtemp = myRound(Val(xmlr.GetAttribute("DBT")))
 
                                                                             If xtemp >= mintemp AndAlso xtemp <= maxtemp Then
@@ -444,7 +434,6 @@ Public Class countrytemperature
     Public Sub exportdata_byexl(ByVal pattern As Integer, ByVal country As String, ByVal area As String)
 
         Dim xcitysheet As String
-        Dim xpreviouscitysheet As String
         Dim xwritchartcount(0, 2) As Integer
         Dim xw0 As Integer
         Dim xmlr As XmlReader
@@ -623,7 +612,6 @@ Public Class countrytemperature
                 End Try
 
                 xw0 = 0
-                xpreviouscitysheet = ""
                 xrecmonth = ""
                 xrecday = ""
                 Do While xmlr.Read()
@@ -754,7 +742,6 @@ Closefile1:
                 End Try
 
                 xw0 = 0
-                xpreviouscitysheet = ""
                 xrecmonth = ""
                 xrecday = ""
                 Do While xmlr.Read()
@@ -875,7 +862,6 @@ Closefile2:
                 End Try
 
                 xw0 = 0
-                xpreviouscitysheet = ""
                 xrecmonth = ""
                 xrecday = ""
                 Do While xmlr.Read()

@@ -39,12 +39,6 @@ Public Class exceltable
         Dim oSheet1 As Excel.Worksheet = Nothing
         Dim oRng As Excel.Range = Nothing
         Dim oRng1 As Excel.Range = Nothing
-        Dim oRng2 As Excel.Range = Nothing
-
-
-        Dim oChartObjs As Excel.ChartObjects = Nothing
-        Dim oChartObj As Excel.ChartObject = Nothing
-        Dim oChart As Excel.Chart = Nothing
 
 
         'Start Excel (Create COM object) 
@@ -360,9 +354,6 @@ Public Class exceltable
             MsgBox("Failed to Save ' " + saveexcelFilename + "',Please Retry!!")
         End Try
 
-        MRComObject(oChartObj, False)
-        MRComObject(oChart, False)
-        MRComObject(oChartObjs, False)
         MRComObject(oSheet, False)
         MRComObject(oSheet1, False)
         MRComObject(oSheets, False)

@@ -412,14 +412,12 @@ Public Class projectinformation
         ' Adds (1), changes (2) or deletes (3) the pjname entry in the project history file,
         ' taking the details from shared values. The file is loaded before the name check, so a
         ' load failure returns -1 first. Success returns the action number.
-        Dim datane As IXMLDOMElement
         Dim datane1 As IXMLDOMElement
         Dim datane4 As IXMLDOMElement
 
         Dim attr_xmldoc As IXMLDOMAttribute
 
         Dim xmldoc As New DOMDocument
-        Dim frm7 As New Form7
 
         xmldoc.async = False
         xmldoc.resolveExternals = False
@@ -889,7 +887,6 @@ Public Class projectinformation
         Dim j As Integer
 
         Dim xmldoc As New DOMDocument
-        Dim ctry As New countrytemperature
 
         xmldoc.async = False
         xmldoc.resolveExternals = False

@@ -430,14 +430,4 @@ Namespace Excel
         End Property
     End Class
 
-    ' Named by exceltable and countrytemperature only; charts are pasted as pictures.
-    Public Class ChartObjects
-    End Class
-
-    Public Class ChartObject
-    End Class
-
-    Public Class Chart
-    End Class
-
 End Namespace
