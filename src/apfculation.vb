@@ -14,7 +14,7 @@ Public Class apfculation
         ' zero on every call. The same holds for each ReDim inside the cases, so no array values
         ' carry over between types.
         ReDim monthdata(11, 6)
-        Dim i, k, n, od, nn, intype As Integer
+        Dim i, k, n, od, nn As Integer
         Dim month_c(maxtemp_c - mintemp_c, 7) As Single
         Dim month_h(maxtemp_h - mintemp_h, 11) As Single
         Dim equip_c(1, 1) As Single
@@ -22,10 +22,7 @@ Public Class apfculation
         Dim equip_h(11, 1) As Single
         Dim breakbalance_h(7, 4) As Single
 
-        intype = comp_type
-
-
-        Select Case intype
+        Select Case comp_type
 
             Case 1   '1划分仅冷型or冷暖型
                 '制冷定额工况
@@ -944,12 +941,11 @@ Public Class apfculation
     Public Function jra4048_cool(ByVal comp_type As Integer) As Integer
 
         ReDim monthdata(11, 6)
-        Dim i, k, od, intype As Integer
+        Dim i, k, od As Integer
         Dim month_c(maxtemp_c - mintemp_c, 7) As Single
         Dim equip_c_find(1, 1) As Single
         Dim breakbalance_c_find(1, 3) As Single
-        intype = comp_type
-        Select Case intype
+        Select Case comp_type
             Case 1
                 ReDim equip_c_find(1, 1)
                 ReDim breakbalance_c_find(2, 3)

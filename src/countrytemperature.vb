@@ -1138,7 +1138,6 @@ Closefile3:
 
         xlApp = CreateObject("Excel.Application")
         Dim xdy As Integer
-        Dim xd1x As Integer
         Dim xdx As Integer
         Dim xcells As Excel.Range
         Dim xcell As Excel.Range
@@ -1217,8 +1216,7 @@ Closefile3:
         Erase datareadarray
         ReDim datareadarray(xdx - 2, 3)
 
-        xd1x = xdx
-        xcell = xlSheet.Range("A2:D" & xd1x.ToString)
+        xcell = xlSheet.Range("A2:D" & xdx.ToString)
         ' Range.Value of a multi-cell range returns a 1-based two-dimensional array, replacing the
         ' ReDim above. For data in rows 2 to 8761, datareadarray runs (1 To 8760, 1 To 4), which
         ' is why xmlimport reads row xw + 1 and columns 1 to 4.
@@ -1275,7 +1273,6 @@ Closefile3:
         Dim xcitychild11 As IXMLDOMElement
         Dim xcitychild10 As IXMLDOMElement
         Dim eachcity(0) As Dataarray
-        Dim xdtv As String
         Dim textval_1 As IXMLDOMNode
         Dim labelname As Object
         Dim childcityfilter As Object
@@ -1312,17 +1309,13 @@ Closefile3:
         doc.async = False
 
         If form5openflag = False Then
-            Dim myResult1 As Boolean
-            myResult1 = doc.load(capitalofcountrytemp_xmlfile & Left(country.Trim, 1) & ".xml")
-            If myResult1 Then
+            If doc.load(capitalofcountrytemp_xmlfile & Left(country.Trim, 1) & ".xml") Then
             Else
                 MsgBox("Xml Base Data File Read Error! Pls Check  \config folder! ")
                 Exit Function
             End If
         Else
-            Dim myResult1 As Boolean
-            myResult1 = doc.load(rwxmlfile)
-            If myResult1 Then
+            If doc.load(rwxmlfile) Then
             Else
                 MsgBox("Xml File Read Error!")
                 Exit Function
@@ -1457,8 +1450,7 @@ Closefile3:
 
                     ' ToString writes the current culture's decimal separator. It is swapped for
                     ' "." because Val, used by the readers, only accepts a period.
-                    xdtv = Replace(eachcity(xcityrecord).t.ToString, GetSDecimal(), ".")
-                    attr9.value = xdtv
+                    attr9.value = Replace(eachcity(xcityrecord).t.ToString, GetSDecimal(), ".")
                     xcitychild11.setAttributeNode(attr9)
                     textval_1 = doc.createTextNode(Chr(13) & "                           ")
                     xcitychild10.appendChild(textval_1)
@@ -1509,8 +1501,7 @@ Closefile3:
                     xcitychild11.setAttributeNode(attr9)
                     attr9 = doc.createAttribute("DBT")
 
-                    xdtv = Replace(eachcity(xcityrecord).t.ToString, GetSDecimal(), ".")
-                    attr9.value = xdtv
+                    attr9.value = Replace(eachcity(xcityrecord).t.ToString, GetSDecimal(), ".")
                     xcitychild11.setAttributeNode(attr9)
                     textval_1 = doc.createTextNode(Chr(13) & "                           ")
                     xcitychild10.appendChild(textval_1)
@@ -1541,8 +1532,7 @@ Closefile3:
                     xcitychild11.setAttributeNode(attr9)
                     attr9 = doc.createAttribute("DBT")
 
-                    xdtv = Replace(eachcity(xcityrecord).t.ToString, GetSDecimal(), ".")
-                    attr9.value = xdtv
+                    attr9.value = Replace(eachcity(xcityrecord).t.ToString, GetSDecimal(), ".")
                     xcitychild11.setAttributeNode(attr9)
                     textval_1 = doc.createTextNode(Chr(13) & "                           ")
                     xcitychild10.appendChild(textval_1)

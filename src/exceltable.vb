@@ -170,10 +170,8 @@ Public Class exceltable
         If setload = "default" Then
             oRng1.Value = "default"
         Else
-            Dim heatloadKW As Single
             ' Divides by 1000 and shows three decimals, for example 2500 becomes "2.500".
-            heatloadKW = CSng(heatload / 1000)
-            oRng1.Value = String.Format("{0:###0.000}", heatloadKW)
+            oRng1.Value = String.Format("{0:###0.000}", heatload / 1000)
         End If
         MRComObject(oRng1, False)
 
@@ -184,9 +182,7 @@ Public Class exceltable
             If setload = "default" Then
                 oRng1.Value = "default *" + Blr.ToString
             Else
-                Dim heatloadKW As Single
-                heatloadKW = CSng(heatload * Blr / 1000)
-                oRng1.Value = String.Format("{0:###0.000}", heatloadKW)
+                oRng1.Value = String.Format("{0:###0.000}", heatload * Blr / 1000)
             End If
             MRComObject(oRng1, False)
         End If

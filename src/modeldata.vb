@@ -11,9 +11,7 @@ Public Class modeldata
     Public Function outmodellistserach() As Integer
         Dim xmlfile As String = basemodel_xmlfile
         Dim reader As Xml.XmlReader = Nothing
-        Dim strmodel As String
 
-        strmodel = ""
         ' Like with a Nothing pattern matches only an empty or Nothing string, so this tests for a
         ' non-empty path.
         If Not (xmlfile Like Nothing) Then
@@ -36,8 +34,7 @@ Public Class modeldata
                     ' the element out. Its children are no Model, so the loop reads on through them.
                     If Not (reader.GetAttribute("OutDoorName") Like Nothing) Then
 
-                        strmodel = reader.GetAttribute("OutDoorName")
-                        arrayList_outdoor.Add(strmodel.Trim)
+                        arrayList_outdoor.Add(reader.GetAttribute("OutDoorName").Trim)
 
                     End If
 
@@ -67,9 +64,7 @@ Ending:
     Public Function inmodellistserach(ByVal outdoormodel As String) As Integer   '-20110303
         Dim xmlfile As String = basemodel_xmlfile
         Dim reader As Xml.XmlReader = Nothing
-        Dim strmodel As String
 
-        strmodel = ""
         If Not (xmlfile Like Nothing) Then
 
             Try
