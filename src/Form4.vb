@@ -19,7 +19,7 @@ Public Class Form4
     ''' <summary>Adding to the last workbook needs one written in this session, and a pattern that
     ''' adds sheets: pattern 0 writes a workbook of its own.</summary>
     Private Sub Offeradd()
-        CheckBox1.Enabled = previous_exported_xsl_file <> "" AndAlso ComboBox1.SelectedIndex > 0
+        CheckBox1.Enabled = previous_exported_xls_file <> "" AndAlso ComboBox1.SelectedIndex > 0
         If Not CheckBox1.Enabled Then CheckBox1.Checked = False
     End Sub
 
@@ -51,7 +51,7 @@ Public Class Form4
         If CheckBox1.Checked Then
             ' New sheets follow the last sheet written, in the workbook written last.
             sameexlfileflag = True
-            exported_xsl_file = previous_exported_xsl_file
+            exported_xls_file = previous_exported_xls_file
         Else
             SaveFileDialog1.Filter = "xls(*.xls)|*.xls|all files(*.*)|*.*"
             SaveFileDialog1.DefaultExt = "xls"
@@ -59,7 +59,7 @@ Public Class Form4
                 Exit Sub
             End If
             sameexlfileflag = False
-            exported_xsl_file = SaveFileDialog1.FileName
+            exported_xls_file = SaveFileDialog1.FileName
             previouscitysheet = ""
         End If
 
@@ -73,9 +73,9 @@ Public Class Form4
         ' The export sets executecount to -1 when it could not open the workbook or the data file,
         ' or save the workbook.
         If executecount <> -1 Then
-            previous_exported_xsl_file = exported_xsl_file
+            previous_exported_xls_file = exported_xls_file
             Offeradd()
-            MsgBox("Export of Temperature Data Has Been Completed!!" + vbCrLf + exported_xsl_file)
+            MsgBox("Export of Temperature Data Has Been Completed!!" + vbCrLf + exported_xls_file)
         End If
     End Sub
 

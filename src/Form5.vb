@@ -11,7 +11,7 @@ Public Class Form5
         form5openflag = False
         TextBox1.Text = "config"
         ' Import reads the workbook chosen last, in this opening or an earlier one.
-        TextBox2.Text = filename_xsl_for_import
+        TextBox2.Text = filename_xls_for_import
         Refreshlist()
     End Sub
 
@@ -64,8 +64,8 @@ Public Class Form5
         If OpenFileDialog2.ShowDialog() <> DialogResult.OK Then
             Exit Sub
         End If
-        filename_xsl_for_import = OpenFileDialog2.FileName
-        TextBox2.Text = filename_xsl_for_import
+        filename_xls_for_import = OpenFileDialog2.FileName
+        TextBox2.Text = filename_xls_for_import
     End Sub
 
     ''' <summary>The country's letter file in config, or the XML file opened here.</summary>
@@ -80,16 +80,16 @@ Public Class Form5
         Dim country As String = ComboBox1.Text.Trim()
         Dim area As String = ComboBox2.Text.Trim()
 
-        If filename_xsl_for_import = "" Or country = "" Or area = "" Then
+        If filename_xls_for_import = "" Or country = "" Or area = "" Then
             MsgBox("Please Select the Workbook, the Country and the Area!!")
             Exit Sub
         End If
 
         Me.Cursor = Cursors.WaitCursor
-        Dim result As Integer = ctry.xcelsheetred(filename_xsl_for_import, area)
+        Dim result As Integer = ctry.xcelsheetred(filename_xls_for_import, area)
         Me.Cursor = Cursors.Default
         If result = 2 Then
-            MsgBox("No Workbook or No Sheet Named '" + area + "' in " + filename_xsl_for_import + "!!")
+            MsgBox("No Workbook or No Sheet Named '" + area + "' in " + filename_xls_for_import + "!!")
             Exit Sub
         ElseIf result = 3 Then
             MsgBox("The Sheet '" + area + "' Must Have Month, Day, Hour and DBT (C) in A1 to D1!!")

@@ -92,13 +92,13 @@ Public Module common_parameter
     Public abilitytype_a As Boolean ' A: true B:false
     Public abilitytype_b As Boolean
 
-    Public exported_xsl_file As String
-    Public previous_exported_xsl_file As String
+    Public exported_xls_file As String
+    Public previous_exported_xls_file As String
     Public filename_xml_for_RW As String
     Public nameofcountry_xmlfile As String
     Public capitalofcountrytemp_xmlfile As String
     Public basemodel_xmlfile As String
-    Public filename_xsl_for_import As String
+    Public filename_xls_for_import As String
     Public defaultexcelFilename_model As String
     Public defaultexcelFilename_param As String
     Public defaultexcelFilename_pjcomparison As String

@@ -449,7 +449,7 @@ Public Class countrytemperature
         Dim xcell As Excel.Range
         Dim xinterior As Excel.Interior
 
-        filename = exported_xsl_file
+        filename = exported_xls_file
         xlApp = CreateObject("Excel.Application")
         ' With alerts on, Close(True, filename) would ask before overwriting an existing file, and
         ' Delete would ask to confirm each sheet.

@@ -71,14 +71,14 @@ Public Class TemperatureTests
             main.Hide()
 
             Dim ctry As New countrytemperature
-            exported_xsl_file = Path.Combine(currentdir, "export.xls")
+            exported_xls_file = Path.Combine(currentdir, "export.xls")
             sameexlfileflag = False
             previouscitysheet = ""
             selectedcountry = "Japan"
             selectedcity = "Osaka"
             ctry.exportdata_byexl(3, "Japan", "Osaka")
-            Assert.Equal(0, ctry.xcelsheetred(exported_xsl_file, "Osaka"))
-            Assert.Equal(2, ctry.xcelsheetred(exported_xsl_file, "Sapporo"))
+            Assert.Equal(0, ctry.xcelsheetred(exported_xls_file, "Osaka"))
+            Assert.Equal(2, ctry.xcelsheetred(exported_xls_file, "Sapporo"))
             For r As Integer = 1 To 48
                 For c As Integer = 1 To 4
                     Assert.Equal(Math.Round(CDbl(osaka(r, c)), 1), Math.Round(CDbl(datareadarray(r, c)), 1))
@@ -98,7 +98,7 @@ Public Class TemperatureTests
         ctry.xcelsheetred(Path.Combine(currentdir, "areas.xls"), "Sapporo")
         ctry.xmlimport("Japan", "Sapporo", False, capitalofcountrytemp_xmlfile & "J.xml")
         File.WriteAllText(nameofcountry_xmlfile, "<ArrayOfCountry><Country Name=""Japan"" /></ArrayOfCountry>")
-        previous_exported_xsl_file = ""
+        previous_exported_xls_file = ""
 
         Using robot As New Robot
             Dim main As Form1 = StartForm1()
@@ -110,8 +110,8 @@ Public Class TemperatureTests
                              f.CheckBox1.Checked = add
                              If Not add Then robot.ChooseFile(f.SaveFileDialog1, Path.Combine(currentdir, "p" & pattern & ".xls"))
                              f.Button1.PerformClick()
-                             Assert.Equal("Export of Temperature Data Has Been Completed!!" & vbCrLf & exported_xsl_file, robot.Messages.Last())
-                             Using stream As New FileStream(exported_xsl_file, FileMode.Open)
+                             Assert.Equal("Export of Temperature Data Has Been Completed!!" & vbCrLf & exported_xls_file, robot.Messages.Last())
+                             Using stream As New FileStream(exported_xls_file, FileMode.Open)
                                  Dim book As New HSSFWorkbook(stream)
                                  Return String.Join(",", Enumerable.Range(0, book.NumberOfSheets).Select(Function(i) book.GetSheetAt(i).SheetName & ":" & book.GetSheetAt(i).LastRowNum))
                              End Using
@@ -137,7 +137,7 @@ Public Class TemperatureTests
             robot.ChooseFile(f.SaveFileDialog1, Path.Combine(currentdir, "gone.xls"))
             f.Button1.PerformClick()
             Assert.Equal("Xml Base Data File Read Error! Pls Check  \config folder! ", robot.Messages.Last())
-            Assert.Equal(Path.Combine(currentdir, "p2.xls"), previous_exported_xsl_file)
+            Assert.Equal(Path.Combine(currentdir, "p2.xls"), previous_exported_xls_file)
             f.Close()
             main.Hide()
         End Using
