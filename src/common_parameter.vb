@@ -267,20 +267,20 @@ Public Module common_parameter
         Const LpBufCount As Integer = 100
 
 
-        Dim vBufString As Integer
+        Dim length As Integer
         ' Pre-filled with nulls so the text the API writes is always followed by a null that InStr
         ' can find.
         Dim lpBufAddress As String = New String(vbNullChar, LpBufCount)
-        Dim strLang As Integer
+        Dim lcid As Integer
         Dim syubetsu As Integer
 
 
-        strLang = GetUserDefaultLCID()
+        lcid = GetUserDefaultLCID()
         syubetsu = LOCALE_SDECIMAL '小数点記号を指定
 
-        vBufString = GetLocaleInfo(strLang, syubetsu, lpBufAddress, LpBufCount)
+        length = GetLocaleInfo(lcid, syubetsu, lpBufAddress, LpBufCount)
 
-        If Not (vBufString = 0) Then
+        If Not (length = 0) Then
             ' InStr is 1-based, so subtracting one drops the terminator. For "," followed by
             ' nulls, InStr gives 2 and Left keeps 1 character.
             GetSDecimal = Left(lpBufAddress, InStr(lpBufAddress, vbNullChar) - 1)
@@ -297,18 +297,18 @@ Public Module common_parameter
         Const LpBufCount As Integer = 100
 
 
-        Dim vBufString As Integer
+        Dim length As Integer
         Dim lpBufAddress As String = New String(vbNullChar, LpBufCount)
-        Dim strLang As Integer
+        Dim lcid As Integer
         Dim syubetsu As Integer
 
 
-        strLang = GetUserDefaultLCID()
+        lcid = GetUserDefaultLCID()
         syubetsu = LOCALE_STHOUSAND '数字の桁区切り記号を指定
 
-        vBufString = GetLocaleInfo(strLang, syubetsu, lpBufAddress, LpBufCount)
+        length = GetLocaleInfo(lcid, syubetsu, lpBufAddress, LpBufCount)
 
-        If Not (vBufString = 0) Then
+        If Not (length = 0) Then
             GetStousand = Left(lpBufAddress, InStr(lpBufAddress, vbNullChar) - 1)
 
         Else
