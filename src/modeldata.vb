@@ -127,13 +127,13 @@ Ending:
         multi = ""
 
         Dim xmlfile As String = basemodel_xmlfile
-        Dim R0 As Xml.XmlReader = Nothing
+        Dim reader As Xml.XmlReader = Nothing
 
         
         If Not (xmlfile Like Nothing) Then
 
             Try
-                R0 = Xml.XmlReader.Create(xmlfile)
+                reader = Xml.XmlReader.Create(xmlfile)
 
             Catch ex As Exception
                 MsgBox("Xml File Read Error!")
@@ -141,68 +141,68 @@ Ending:
 
             End Try
             
-            While R0.Read
+            While reader.Read
 
-                If R0.NodeType = Xml.XmlNodeType.Element AndAlso R0.LocalName = "Model" Then
-                    If (Trim(R0.GetAttribute("OutDoorName")) = outdoormodel.Trim) AndAlso (Trim(R0.GetAttribute("InDoorName")) = indoormodel.Trim) Then
+                If reader.NodeType = Xml.XmlNodeType.Element AndAlso reader.LocalName = "Model" Then
+                    If (Trim(reader.GetAttribute("OutDoorName")) = outdoormodel.Trim) AndAlso (Trim(reader.GetAttribute("InDoorName")) = indoormodel.Trim) Then
 
 
                         ' Reads the children of the matched Model, and the next Model start
                         ' element ends it. When the match is the last Model, this runs to end of
                         ' file and the check after the outer loop decides the result.
-                        While R0.Read
-                            If R0.NodeType = Xml.XmlNodeType.Element Then
-                                Select Case R0.LocalName
+                        While reader.Read
+                            If reader.NodeType = Xml.XmlNodeType.Element Then
+                                Select Case reader.LocalName
                                     Case "Type"
 
-                                        If Not (R0.GetAttribute("Comp") Like Nothing) Then
+                                        If Not (reader.GetAttribute("Comp") Like Nothing) Then
                                             ' Val reads a period as the decimal point in every
                                             ' culture, and a non-numeric value as 0.
-                                            comptype = Val(R0.GetAttribute("Comp"))
+                                            comptype = Val(reader.GetAttribute("Comp"))
                                         End If
-                                        If Not (R0.GetAttribute("Multi") Like Nothing) Then
-                                            multi = R0.GetAttribute("Multi").Trim
+                                        If Not (reader.GetAttribute("Multi") Like Nothing) Then
+                                            multi = reader.GetAttribute("Multi").Trim
                                         End If
                                         
                                     Case "Cool"
-                                        If Not (R0.GetAttribute("NormalCapacity") Like Nothing) Then
-                                            coolratedability = Val(R0.GetAttribute("NormalCapacity"))
+                                        If Not (reader.GetAttribute("NormalCapacity") Like Nothing) Then
+                                            coolratedability = Val(reader.GetAttribute("NormalCapacity"))
                                         End If
-                                        If Not (R0.GetAttribute("NormalConsumption") Like Nothing) Then
-                                            coolratedpower = Val(R0.GetAttribute("NormalConsumption"))
+                                        If Not (reader.GetAttribute("NormalConsumption") Like Nothing) Then
+                                            coolratedpower = Val(reader.GetAttribute("NormalConsumption"))
 
                                         End If
-                                        If Not (R0.GetAttribute("InterlevelCapacity") Like Nothing) Then
-                                            coolhalfability = Val(R0.GetAttribute("InterlevelCapacity"))
+                                        If Not (reader.GetAttribute("InterlevelCapacity") Like Nothing) Then
+                                            coolhalfability = Val(reader.GetAttribute("InterlevelCapacity"))
                                         End If
-                                        If Not (R0.GetAttribute("InterlevelConsumption") Like Nothing) Then
-                                            coolhalfpower = Val(R0.GetAttribute("InterlevelConsumption"))
+                                        If Not (reader.GetAttribute("InterlevelConsumption") Like Nothing) Then
+                                            coolhalfpower = Val(reader.GetAttribute("InterlevelConsumption"))
                                         End If
                                     Case "Heat"
-                                        If Not (R0.GetAttribute("NormalCapacity") Like Nothing) Then
-                                            heatratedability = Val(R0.GetAttribute("NormalCapacity"))
+                                        If Not (reader.GetAttribute("NormalCapacity") Like Nothing) Then
+                                            heatratedability = Val(reader.GetAttribute("NormalCapacity"))
                                         End If
-                                        If Not (R0.GetAttribute("NormalConsumption") Like Nothing) Then
-                                            heatratedpower = Val(R0.GetAttribute("NormalConsumption"))
+                                        If Not (reader.GetAttribute("NormalConsumption") Like Nothing) Then
+                                            heatratedpower = Val(reader.GetAttribute("NormalConsumption"))
                                         End If
-                                        If Not (R0.GetAttribute("InterlevelCapacity") Like Nothing) Then
-                                            heathalfability = Val(R0.GetAttribute("InterlevelCapacity"))
+                                        If Not (reader.GetAttribute("InterlevelCapacity") Like Nothing) Then
+                                            heathalfability = Val(reader.GetAttribute("InterlevelCapacity"))
                                         End If
-                                        If Not (R0.GetAttribute("InterlevelConsumption") Like Nothing) Then
-                                            heathalfpower = Val(R0.GetAttribute("InterlevelConsumption"))
+                                        If Not (reader.GetAttribute("InterlevelConsumption") Like Nothing) Then
+                                            heathalfpower = Val(reader.GetAttribute("InterlevelConsumption"))
                                         End If
-                                        If Not (R0.GetAttribute("LowerCapacity") Like Nothing) Then '-20110614 for hHX/HX before comment
-                                            heatlowratedability = Val(R0.GetAttribute("LowerCapacity"))
+                                        If Not (reader.GetAttribute("LowerCapacity") Like Nothing) Then '-20110614 for hHX/HX before comment
+                                            heatlowratedability = Val(reader.GetAttribute("LowerCapacity"))
                                         End If
-                                        If Not (R0.GetAttribute("LowerConsumption") Like Nothing) Then
-                                            heatlowratedpower = Val(R0.GetAttribute("LowerConsumption"))
+                                        If Not (reader.GetAttribute("LowerConsumption") Like Nothing) Then
+                                            heatlowratedpower = Val(reader.GetAttribute("LowerConsumption"))
                                         End If
 
 
                                     ' Reaching another Model means every Type, Cool and Heat child
                                     ' of the match has been read.
                                     Case "Model"
-                                        R0.Close()
+                                        reader.Close()
 
                                         If coolratedability = 0.0 Or coolratedpower = 0.0 Or coolhalfability = 0.0 Or coolhalfpower = 0.0 Or (heatratedability = 0.0 Or heatratedpower = 0.0 Or heathalfability = 0.0 Or heathalfpower = 0.0 Or heatlowratedability = 0.0 Or heatlowratedpower = 0.0) Or comptype = 0 Or multi = "" Then
                                             Return 1
@@ -224,7 +224,7 @@ Ending:
             End While
 
 
-            R0.Close()
+            reader.Close()
             If coolratedability = 0.0 Or coolratedpower = 0.0 Or coolhalfability = 0.0 Or coolhalfpower = 0.0 Or heatratedability = 0.0 Or heatratedpower = 0.0 Or heathalfability = 0.0 Or heathalfpower = 0.0 Or heatlowratedability = 0.0 Or heatlowratedpower = 0.0 Or comptype = 0 Or multi = "" Then
                 Return 1
             Else
