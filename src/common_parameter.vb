@@ -272,13 +272,11 @@ Public Module common_parameter
         ' can find.
         Dim lpBufAddress As String = New String(vbNullChar, LpBufCount)
         Dim lcid As Integer
-        Dim syubetsu As Integer
 
 
         lcid = GetUserDefaultLCID()
-        syubetsu = LOCALE_SDECIMAL '小数点記号を指定
 
-        length = GetLocaleInfo(lcid, syubetsu, lpBufAddress, LpBufCount)
+        length = GetLocaleInfo(lcid, LOCALE_SDECIMAL, lpBufAddress, LpBufCount)
 
         If Not (length = 0) Then
             ' InStr is 1-based, so subtracting one drops the terminator. For "," followed by
@@ -300,13 +298,11 @@ Public Module common_parameter
         Dim length As Integer
         Dim lpBufAddress As String = New String(vbNullChar, LpBufCount)
         Dim lcid As Integer
-        Dim syubetsu As Integer
 
 
         lcid = GetUserDefaultLCID()
-        syubetsu = LOCALE_STHOUSAND '数字の桁区切り記号を指定
 
-        length = GetLocaleInfo(lcid, syubetsu, lpBufAddress, LpBufCount)
+        length = GetLocaleInfo(lcid, LOCALE_STHOUSAND, lpBufAddress, LpBufCount)
 
         If Not (length = 0) Then
             GetStousand = Left(lpBufAddress, InStr(lpBufAddress, vbNullChar) - 1)
